@@ -1,0 +1,53 @@
+Partial Class frmMain
+    Inherits System.Windows.Forms.Form
+
+    Friend WithEvents Label_hd_tim As System.Windows.Forms.Label
+    Friend WithEvents Label_hd_0 As System.Windows.Forms.Label
+    Friend WithEvents Label_hd_1 As System.Windows.Forms.Label
+    Friend WithEvents Label_hd_2 As System.Windows.Forms.Label
+    Friend WithEvents Label_hd_3 As System.Windows.Forms.Label
+    Friend WithEvents Label_hd_4 As System.Windows.Forms.Label
+    Friend WithEvents Btn_Preset As System.Windows.Forms.Button
+    Friend WithEvents GrpBox_Connection As System.Windows.Forms.GroupBox
+    Friend WithEvents GrpBox_Trigger As System.Windows.Forms.GroupBox
+    Friend WithEvents GrpBox_Logmag As System.Windows.Forms.GroupBox
+    Friend WithEvents GrpBox_Meas As System.Windows.Forms.GroupBox
+    Friend WithEvents GrpBox_Marker As System.Windows.Forms.GroupBox
+    Friend WithEvents Text_CurrectCalStatus As TextBox
+    Friend WithEvents Text_CurrectFreq As TextBox
+    Friend WithEvents Text_CurrectLogmag As TextBox
+    Friend WithEvents Text_CurrectPhase As TextBox
+    Friend WithEvents Text_CurrectLinmag As TextBox
+    Friend WithEvents Label_Connection_Board_No As Label
+    Friend WithEvents Label_Connection_IP_Address As Label
+    Friend WithEvents Label_Scale_Logmag_Ref As Label
+    Friend WithEvents Label_Scale_Logmag_Posi As Label
+    Friend WithEvents Label_Scale_Logmag_Div As Label
+    Friend WithEvents Label_Z0 As Label
+    Friend WithEvents Label_Z0_Unit As Label
+    Friend WithEvents Label_Conv As Label
+    Friend WithEvents Label_Sweep_Time As Label
+    Friend WithEvents Label_Sweep_Time_Unit As Label
+    Friend WithEvents Btn_Connection_Connect As Button
+    Friend WithEvents Text_Connection_IP_Address As TextBox
+    Friend WithEvents CmbBox_Connection_Board_No As ComboBox
+    Friend WithEvents CmbBox_Ch As ComboBox
+    Friend WithEvents Btn_Trigger_Hold_Abort As Button
+    Friend WithEvents Btn_Trigger_Cont As Button
+    Friend WithEvents Text_Trigger_0 As TextBox
+    Friend WithEvents Chk_Part As CheckBox
+    Friend WithEvents Btn_Trigger_Single As Button
+    Friend WithEvents Text_Trigger_1 As TextBox
+    Friend WithEvents Btn_Scale1_Auto As Button
+    Friend WithEvents Text_Scale1_Div As TextBox
+    Friend WithEvents Text_Scale1_Ref As TextBox
+    Friend WithEvents Text_Scale1_Posi As TextBox
+    Friend WithEvents Text_Sweep_Time As TextBox
+    Friend WithEvents Text_Z0 As TextBox
+    Friend WithEvents CmbBox_Conv As ComboBox
+    Friend WithEvents Btn_Marker_Min As Button
+    Friend WithEvents Btn_Marker_Max As Button
+    Friend WithEvents Btn_Marker_to_Center As Button
+    Friend WithEvents Btn_Marker_Zero_Deg As Button
+    Friend WithEvents RdoBtn_Meas_R As RadioButton
+End Class

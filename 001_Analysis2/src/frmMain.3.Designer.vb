@@ -1,0 +1,52 @@
+Partial Class frmMain
+    Inherits System.Windows.Forms.Form
+
+    Friend WithEvents RdoBtn_Meas_S11 As RadioButton
+    Friend WithEvents RdoBtn_Meas_S21 As RadioButton
+    Friend WithEvents SaveFileDialog_DLD As SaveFileDialog
+    Friend WithEvents RdoBtn_Meas_A As System.Windows.Forms.RadioButton
+    Friend WithEvents RdoBtn_Meas_AR As System.Windows.Forms.RadioButton
+    Friend WithEvents CmbBox_Scale1_Div_Unit As ComboBox
+    Friend WithEvents CmbBox_Scale1_Ref_Unit As ComboBox
+    Friend WithEvents Chk_Compensate As CheckBox
+    Friend WithEvents PictBox_Polar As PictureBox
+    Friend WithEvents PictBox_Rectangular As PictureBox
+    Friend WithEvents Text_MkrFreq As TextBox
+    Friend WithEvents BtnMkrPosiStepH As Button
+    Friend WithEvents BtnMkrPosiH As Button
+    Friend WithEvents BtnMkrPosiL As Button
+    Friend WithEvents BtnMkrPosiStepL As Button
+    Friend WithEvents Chk_ZeroSearch As CheckBox
+    Friend WithEvents Chk_MinSearch As CheckBox
+    Friend WithEvents Chk_MaxSearch As CheckBox
+    Friend WithEvents CmbBox_Trc1 As ComboBox
+    Friend WithEvents Label_MkrTergetTrace As Label
+    Friend WithEvents CmbBox_Mkr_Unit As ComboBox
+    Friend WithEvents MenuStrip1 As MenuStrip
+    Friend WithEvents FileToolStripMenuItem As ToolStripMenuItem
+    Friend WithEvents ReadSettingsToolStripMenuItem As ToolStripMenuItem
+    Friend WithEvents SaveSettingsToolStripMenuItem As ToolStripMenuItem
+    Friend WithEvents SetupToolStripMenuItem As ToolStripMenuItem
+    Friend WithEvents ElectricalLengthCorrectionToolStripMenuItem As ToolStripMenuItem
+    Friend WithEvents Text_CurrectImpedance As TextBox
+    Friend WithEvents Label_hd_5 As Label
+    Friend WithEvents Label2 As Label
+    Friend WithEvents ToolTip1 As ToolTip
+    Friend WithEvents Label_MkrTergetTraceScale As Label
+    Friend WithEvents GroupBox2 As GroupBox
+    Friend WithEvents Chk_Mkr2 As CheckBox
+    Friend WithEvents Btn_Mkr2 As Button
+    Friend WithEvents Btn_Mkr1 As Button
+    Friend WithEvents Chk_Mkr1 As CheckBox
+    Friend WithEvents Chk_Mkr3 As CheckBox
+    Friend WithEvents Btn_Mkr3 As Button
+    Friend WithEvents Btn_Mkr4 As Button
+    Friend WithEvents Btn_Mkr5 As Button
+    Friend WithEvents Btn_Mkr6 As Button
+    Friend WithEvents Chk_Mkr4 As CheckBox
+    Friend WithEvents Chk_Mkr5 As CheckBox
+    Friend WithEvents Chk_Mkr6 As CheckBox
+    Friend WithEvents Label_Time As Label
+    Friend WithEvents Chk_MkrLists As System.Windows.Forms.CheckBox
+    Friend WithEvents Timer1 As Timer
+End Class
