@@ -160,7 +160,7 @@ Public Class ClsBNA
     ''' BisGetIpStr
     ''' </summary>
     Public Declare Function BisGetIpStr Lib "bis.dll" _
-        Alias "BisGetIpStr" (ByVal strCmpName As String, ByRef strIpAddr As String) As Integer
+        Alias "BisGetIpStr" (ByVal strCmpName As String, <MarshalAs(UnmanagedType.LPStr)> ByRef strIpAddr As String) As Integer
 
     Public Declare Function BisAbor Lib "bis.dll" _
         Alias "BisAbor" (ByVal lngPID As Integer) As Integer
@@ -563,7 +563,7 @@ Public Class ClsBNA
         Alias "QrySystErr" (ByVal lngPID As Integer, ByRef lngNo As Integer) As Integer
 
     Public Declare Function QrySystIden Lib "bis.dll" _
-        Alias "QrySystIden" (ByVal lngPID As Integer, ByRef strIdn As String) As Integer
+        Alias "QrySystIden" (ByVal lngPID As Integer, <MarshalAs(UnmanagedType.LPStr)> ByRef strIdn As String) As Integer
 
     Public Declare Function BisTracData Lib "bis.dll" _
         Alias "BisTracData" (ByVal lngPID As Integer, ByVal lngTr As Integer, ByVal lngStrP As Integer, ByVal lngStpP As Integer, ByRef fltBuff As Single, ByVal lngSize As Integer) As Integer

@@ -82,7 +82,7 @@ Module MdlMain
                     _freq = value
                     ' The inverse of the Posi setter: a frequency is mapped back to a point
                     ' position.
-                    _Posi = Bna(BdId).Fetch.Item(value)
+                    _Posi = Bna(BdId).Fetch(value)
                 End Set
                 Get
                     Return _freq

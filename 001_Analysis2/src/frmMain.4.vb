@@ -110,7 +110,7 @@ Partial Public Class frmMain
 
             ' The new sweep moves the point positions, so the marker is found again by its
             ' frequency.
-            Current.Mkr(Current.MkrActiveNum).Posi = Bna(BdId).Fetch.Idx(TgtFrq)
+            Current.Mkr(Current.MkrActiveNum).Posi = Bna(BdId).Fetch(TgtFrq)
 
 
             Get_stim()
