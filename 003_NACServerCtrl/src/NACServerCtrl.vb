@@ -9,7 +9,7 @@ Public Class NACServerCtrl
     Private Declare Function GetWindowThreadProcessId& Lib "USER32" (ByVal hwnd&, lpdwProcessId&)
     Private Declare Function WaitForSingleObject& Lib "kernel32" (ByVal hHandle&, ByVal dwMilliseconds&)
 
-    Private Declare Function FindWindow& Lib "USER32" Alias "FindWindowA" (ByVal lpClassName$, ByVal lpWindowName$)
+    Private Declare Function FindWindow& Lib "USER32" Alias "FindWindowA" (<MarshalAs(UnmanagedType.LPStr)> ByVal lpClassName$, ByVal lpWindowName$)
     Private Declare Function SendMessage& Lib "USER32" Alias "SendMessageA" (ByVal hwnd&, ByVal wMsg&, ByVal wParam&, ByVal lParam&)
     'Windows API
     Private Declare Function SetForegroundWindow& Lib "USER32" (ByVal hwnd&)
@@ -149,9 +149,7 @@ Public Class NACServerCtrl
 
     End Function
     ''' <summary>
-    ''' Only "/d" or "-d" is forwarded to the server; any other strOpt is ignored. There is a single
-    ''' window lookup 20 ms after launch, so a slow start returns 0 even though the process was
-    ''' started.
+    ''' Only "/d" or "-d" is forwarded to the server; any other strOpt is ignored.
     ''' </summary>
     Function StartUp2(ByRef path As String, ByRef strOpt As String) As Integer
         Dim ret As Integer
@@ -162,6 +160,7 @@ Public Class NACServerCtrl
         Dim SaveDir As String
         Dim objHandle As Integer
         Dim compHandle As Integer
+        Dim j As Integer
 
         ret = 0
 
@@ -190,10 +189,16 @@ Public Class NACServerCtrl
             Else
                 Call Shell("NACServer.exe", AppWinStyle.NormalNoFocus)
             End If
-            Call Shell("NACServer.exe", AppWinStyle.NormalNoFocus)
             Call changeDir(SaveDir)
-            objHandle = FindWindow(vbNullString, serverTitle)
-            Call Sleep(20)
+            ' Polls, as StartUp does, up to 32 times with 100 ms between tries.
+            While objHandle = 0
+                objHandle = FindWindow(vbNullString, serverTitle)
+                Call Sleep(100)
+                If j > 30 Then
+                    Exit While
+                End If
+                j = j + 1
+            End While
 
             compHandle = FindWindow(vbNullString, "NACServer")
             If compHandle <> 0 Then
@@ -213,8 +218,7 @@ Public Class NACServerCtrl
     End Function
     ''' <summary>
     ''' Starts the server for one board. For BdNo = 2 the command is "NACServer.exe  /2" and the
-    ''' awaited title is "Network Analyzer Control Server #2". Like StartUp2, it makes only one
-    ''' lookup 20 ms after launch.
+    ''' awaited title is "Network Analyzer Control Server #2".
     ''' </summary>
     Function StartUp3(ByRef path As String, ByRef BdNo As Integer) As Integer
         Dim ret As Integer
@@ -225,6 +229,7 @@ Public Class NACServerCtrl
         Dim SaveDir As String
         Dim objHandle As Integer
         Dim compHandle As Integer
+        Dim j As Integer
 
         ret = 0
 
@@ -251,8 +256,15 @@ Public Class NACServerCtrl
             Call Shell("NACServer.exe" & "  " & "/" & CStr(BdNo), AppWinStyle.NormalNoFocus)
 
             Call changeDir(SaveDir)
-            objHandle = FindWindow(vbNullString, serverTitle)
-            Call Sleep(20)
+            ' Polls, as StartUp does, up to 32 times with 100 ms between tries.
+            While objHandle = 0
+                objHandle = FindWindow(vbNullString, serverTitle)
+                Call Sleep(100)
+                If j > 30 Then
+                    Exit While
+                End If
+                j = j + 1
+            End While
 
             compHandle = FindWindow(vbNullString, "NACServer")
             If compHandle <> 0 Then
@@ -282,6 +294,7 @@ Public Class NACServerCtrl
         Dim SaveDir As String
         Dim objHandle As Integer
         Dim compHandle As Integer
+        Dim j As Integer
 
         ret = 0
 
@@ -311,8 +324,15 @@ Public Class NACServerCtrl
                 Call Shell("NACServer.exe" & "  " & "/" & CStr(BdNo), AppWinStyle.NormalNoFocus)
             End If
             Call changeDir(SaveDir)
-            objHandle = FindWindow(vbNullString, serverTitle)
-            Call Sleep(20)
+            ' Polls, as StartUp does, up to 32 times with 100 ms between tries.
+            While objHandle = 0
+                objHandle = FindWindow(vbNullString, serverTitle)
+                Call Sleep(100)
+                If j > 30 Then
+                    Exit While
+                End If
+                j = j + 1
+            End While
 
             compHandle = FindWindow(vbNullString, "NACServer")
             If compHandle <> 0 Then

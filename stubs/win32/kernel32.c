@@ -1,0 +1,9 @@
+/* Stands in for the Windows kernel32 function that NACServerCtrl calls (Sleep). */
+#include <stdint.h>
+#include <unistd.h>
+
+void Sleep(int64_t dwMilliseconds)
+{
+    if (dwMilliseconds > 0)
+        usleep((useconds_t)(dwMilliseconds * 1000));
+}
