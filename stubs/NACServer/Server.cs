@@ -105,6 +105,8 @@ namespace NACServerStandIn
             foreach (long n in boardNumbers) boards[n] = new int[] { 0, 0 };
             Text = title;
             ClientSize = new Size(420, 200);
+            StartPosition = FormStartPosition.Manual;
+            Location = new Point(40, 320); // below the samples' window where no window manager places it
             Controls.Add(list);
             Shown += (s, e) => { ShowBoards(); ready = true; };
             FormClosed += (s, e) => { window.Unregister(); if (notice != null) notice.Unregister(); };
@@ -173,7 +175,8 @@ namespace NACServerStandIn
                 if (noticeForm == null)
                 {
                     var ok = new Button { Text = "OK", DialogResult = DialogResult.OK, Location = new Point(120, 60) };
-                    noticeForm = new Form { Text = "NACServer", ClientSize = new Size(320, 100), AcceptButton = ok };
+                    noticeForm = new Form { Text = "NACServer", ClientSize = new Size(320, 100), AcceptButton = ok,
+                        StartPosition = FormStartPosition.Manual, Location = new Point(500, 320) };
                     noticeForm.Controls.Add(new Label { Name = "text", AutoSize = true, Location = new Point(12, 20) });
                     noticeForm.Controls.Add(ok);
                     noticeForm.FormClosed += (s, e) => { CloseNotice(current); noticeForm = null; };
