@@ -2,8 +2,9 @@
  * F1 and F2 for each drive level it computes the resonance resistance CI and the frequency shift. */
 #include <complex.h>
 
-/* re/im hold n points, F1 then F2 for each level; CI (ohm) and dF (Hz, resonance minus cfreq)
- * get one value per level. The reactance is taken as linear in frequency between F1 and F2. */
+/* re/im hold n points of the converted trace (a Y conversion: G + jB in siemens), F1 then F2 for
+ * each level; CI (ohm) and dF (Hz, resonance minus cfreq) get one value per level. The reactance
+ * is taken as linear in frequency between F1 and F2. */
 int DldCalc(int n, double cfreq, double f1, double f2, const float *re, const float *im, float *ci, float *df)
 {
     if (n < 2 || f1 == f2) return -1;
