@@ -75,6 +75,9 @@ Public Class frmCalibrations
                 Bna(BdId).Cal.GetCKit1()
             End If
         End If
+        ' The sizes above fit the 6x12 font the form was laid out in (AutoScaleDimensions). A
+        ' larger system font has already scaled the controls, so the window is scaled alike.
+        Me.Size = New Size(Me.Width * CurrentAutoScaleDimensions.Width \ 6, Me.Height * CurrentAutoScaleDimensions.Height \ 12)
         get_stim()
         ' 2000 ms is the status refresh period. The MouseHover handlers pause and resume it.
         Timer1.Interval = 2000

@@ -540,7 +540,7 @@ Public Class frmDld
             Call Bna(BdId).Fetch.MaxMin(0, Current_DLD.point - 1, Bna(BdId).Trc.Dld_CI, val_max, pos_max, ohm_max, val_min, pos_min, ohm_min)
             ' Get_stim must run before DispDldResultTrc. The trace routine reloads Ref, Pdiv and
             ' Pos from the text boxes, so it would otherwise redraw with the old scale.
-            Call frmMain.auto_scale(ohm_min, ohm_max, Bna(BdId).Trc.Dld_CI.Ref, Bna(BdId).Trc.Dld_CI.Pdiv, Bna(BdId).Trc.Dld_CI.Pos)
+            Call frmMain.auto_scale(ohm_max, ohm_min, Bna(BdId).Trc.Dld_CI.Ref, Bna(BdId).Trc.Dld_CI.Pdiv, Bna(BdId).Trc.Dld_CI.Pos)
             Get_stim()
             DispDldResultTrc(Current_DLD.point)
         Catch ex As System.Exception
@@ -558,7 +558,7 @@ Public Class frmDld
         Try
             ' The ohm_ variables hold delta F values here.
             Call Bna(BdId).Fetch.MaxMin(0, Current_DLD.point - 1, Bna(BdId).Trc.Dld_DF, val_max, pos_max, ohm_max, val_min, pos_min, ohm_min)
-            Call frmMain.auto_scale(ohm_min, ohm_max, Bna(BdId).Trc.Dld_DF.Ref, Bna(BdId).Trc.Dld_DF.Pdiv, Bna(BdId).Trc.Dld_DF.Pos)
+            Call frmMain.auto_scale(ohm_max, ohm_min, Bna(BdId).Trc.Dld_DF.Ref, Bna(BdId).Trc.Dld_DF.Pdiv, Bna(BdId).Trc.Dld_DF.Pos)
             Get_stim()
             DispDldResultTrc(Current_DLD.point)
         Catch ex As System.Exception
@@ -627,7 +627,7 @@ Public Class frmDld
             Dim data As IDataObject = Clipboard.GetDataObject()
 
             '取得したデータがビットマップか調べる
-            If data.GetDataPresent(DataFormats.Bitmap) Then
+            If data IsNot Nothing AndAlso data.GetDataPresent(DataFormats.Bitmap) Then
 
                 'クリップボードからデータを取り出す
                 Dim bmp As Bitmap = DirectCast(data.GetData(DataFormats.Bitmap), Bitmap)
