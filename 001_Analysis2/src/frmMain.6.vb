@@ -786,7 +786,7 @@ Partial Public Class frmMain
             'clipboradの画像をjpgで保存
             Dim data As IDataObject = Clipboard.GetDataObject
             ' If no bitmap reached the clipboard, the CSV is still saved but no JPEG is written.
-            If data.GetDataPresent(DataFormats.Bitmap) Then
+            If data IsNot Nothing AndAlso data.GetDataPresent(DataFormats.Bitmap) Then
                 Dim bmp As Bitmap = DirectCast(data.GetData(DataFormats.Bitmap), Bitmap)
                 ' The JPEG goes in the CSV's folder and takes its base name. For example,
                 ' run_CH1.csv gets run_CH1.jpg beside it.
