@@ -371,21 +371,28 @@ Partial Public Class frmMain
 						Bna(BdId).Fetch.CnvReImToImp(sngFreqHz, VecA#, VecB#, VecC#)
 						StrI = String.Format("Imp:{0,7:#0.000}+j{1,7:#0.000}", VecA#, VecB#)
 						dspX.Text(intStartX + 152, intStartY + (intLineCnt * 12), StrI, Color.WhiteSmoke)
-						Text_CurrectFreq.Text = StrA
-						Text_CurrectLogmag.Text = String.Format("{0,7:#0.000} ", Bna(BdId).Fetch.mkr(Bna(BdId).Trc.Logmag.Data, sngFreqHz))
-						Text_CurrectPhase.Text = String.Format("{0,7:#0.000} ", Bna(BdId).Fetch.mkr(Bna(BdId).Trc.Phase.Data, sngFreqHz))
-						Text_CurrectLinmag.Text = String.Format("{0,7:G5} ", Bna(BdId).Fetch.mkr(Bna(BdId).Trc.Linmag.Data, sngFreqHz))
-						' The impedance box shows only VecA; VecC is not displayed anywhere.
-						Text_CurrectImpedance.Text = String.Format("{0,7:#0.000} ", VecA#)
+						' Controls belong to the window's thread: Mono refuses changes made from this one.
+						Me.Invoke(New SetFocusDelegate(Sub()
+							Text_CurrectFreq.Text = StrA
+							Text_CurrectLogmag.Text = String.Format("{0,7:#0.000} ", Bna(BdId).Fetch.mkr(Bna(BdId).Trc.Logmag.Data, sngFreqHz))
+							Text_CurrectPhase.Text = String.Format("{0,7:#0.000} ", Bna(BdId).Fetch.mkr(Bna(BdId).Trc.Phase.Data, sngFreqHz))
+							Text_CurrectLinmag.Text = String.Format("{0,7:G5} ", Bna(BdId).Fetch.mkr(Bna(BdId).Trc.Linmag.Data, sngFreqHz))
+							' The impedance box shows only VecA; VecC is not displayed anywhere.
+							Text_CurrectImpedance.Text = String.Format("{0,7:#0.000} ", VecA#)
+						End Sub))
 					Else
-						Text_CurrectFreq.Text = Nothing
-						Text_CurrectLogmag.Text = Nothing
-						Text_CurrectPhase.Text = Nothing
-						Text_CurrectLinmag.Text = Nothing
-						Text_CurrectImpedance.Text = Nothing
+						Me.Invoke(New SetFocusDelegate(Sub()
+							Text_CurrectFreq.Text = Nothing
+							Text_CurrectLogmag.Text = Nothing
+							Text_CurrectPhase.Text = Nothing
+							Text_CurrectLinmag.Text = Nothing
+							Text_CurrectImpedance.Text = Nothing
+						End Sub))
 					End If
-					dsp1.Refresh()
-					dsp2.Refresh()
+					Me.Invoke(New SetFocusDelegate(Sub()
+						dsp1.Refresh()
+						dsp2.Refresh()
+					End Sub))
 
 					' Pumps pending window messages, so checkbox, combo and button changes take
 					' effect between frames.
@@ -400,8 +407,10 @@ Partial Public Class frmMain
 				' after at least three frames in this pass.
 				If 1 < LoopCnt Then
 					stpw.Stop()
-					Label_Time.Text = stpw.ElapsedMilliseconds.ToString("0.00")
-					If Btn_Trigger_Single.BackColor <> SystemColors.ControlLight Then Btn_Trigger_Single.BackColor = SystemColors.ControlLight
+					Me.Invoke(New SetFocusDelegate(Sub()
+						Label_Time.Text = stpw.ElapsedMilliseconds.ToString("0.00")
+						If Btn_Trigger_Single.BackColor <> SystemColors.ControlLight Then Btn_Trigger_Single.BackColor = SystemColors.ControlLight
+					End Sub))
 					Post_sweep_processing()
 				End If
 				Application.DoEvents()
