@@ -2270,7 +2270,7 @@ Public Class ClsBNA
             Dim re As Double = bna.Trc.UdtReal.Data(CInt(po))
             Dim im As Double = bna.Trc.UdtImag.Data(CInt(po))
             Dim f As Double = bna.Trc.FreqTbl(CInt(po))
-            Dim z0 As Double = bna.Trc.Z0
+            Dim z0 As Double = bna.Z0
             ret = CnvReImToImp(re, im, f, z0, R, X, XX)
             Return ret
         End Function
@@ -2741,9 +2741,9 @@ Public Class ClsBNA
                             Array.Copy(bna.Trc.UdtReal.Data, bna.Trc.CnvG.Data, last)
                             Array.Copy(bna.Trc.UdtImag.Data, bna.Trc.CnvB.Data, last)
                         Case 3
-                            make_YRefl(0, last, bna.Trc.Z0, bna.Trc.DatReal.Data, bna.Trc.DatImag.Data, bna.Trc.CnvG.Data, bna.Trc.CnvB.Data)
+                            make_YRefl(0, last, bna.Z0, bna.Trc.DatReal.Data, bna.Trc.DatImag.Data, bna.Trc.CnvG.Data, bna.Trc.CnvB.Data)
                         Case 1
-                            make_YTrans(0, last, bna.Trc.Z0, bna.Trc.DatReal.Data, bna.Trc.DatImag.Data, bna.Trc.CnvG.Data, bna.Trc.CnvB.Data)
+                            make_YTrans(0, last, bna.Z0, bna.Trc.DatReal.Data, bna.Trc.DatImag.Data, bna.Trc.CnvG.Data, bna.Trc.CnvB.Data)
                     End Select
                 End If
                 If bna.Lcl_Abort Then

@@ -89,11 +89,10 @@ Partial Public Class frmMain
             Dim frq2 As Double = Bna(BdId).Seg(nSeg).dblFreq2
             Dim Span As Double = frq2 - frq1
 
-            ' Bit 0 set means the segment is already center/span, so the span comes from the text
-            ' box. A non-numeric span throws here, before any segment is changed.
+            ' Bit 0 set means the segment is already center/span, so Freq2 holds the span in Hz.
             If Bna(BdId).Seg(nSeg).lngFtype And &H1 Then
                 'セグメントタイプはリニアスパン
-                Span = Convert.ToDouble(Text_Stimulus_Span.Text)    'スパン値
+                Span = Bna(BdId).Seg(nSeg).dblFreq2    'スパン値
             End If
 
             '中央移動

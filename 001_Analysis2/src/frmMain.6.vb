@@ -29,7 +29,7 @@ Partial Public Class frmMain
             ' Only Enter (13) applies the upper clamp. Other keys only rewrite the text as a plain
             ' integer, so "0050" becomes "50".
             If keycode = 13 Then
-                If Bna(BdId).SegPoints < trigger_0 Then
+                If Bna(BdId).SegPoints <= trigger_0 Then
                     trigger_0 = Bna(BdId).SegPoints - 1
                 End If
             End If
@@ -69,7 +69,7 @@ Partial Public Class frmMain
             ' only on Enter.
             trigger1 = Convert.ToInt32(Text_Trigger_1.Text)
             If keycode = 13 Then
-                If Bna(BdId).SegPoints < trigger1 Then
+                If Bna(BdId).SegPoints <= trigger1 Then
                     trigger1 = Bna(BdId).SegPoints - 1
                 End If
             End If

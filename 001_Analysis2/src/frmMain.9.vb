@@ -40,7 +40,8 @@ Partial Public Class frmMain
                     Text_Stimulus_Point.Text = .Seg(n).lngPntN.ToString
                     Text_Stimulus_Power1.Text = .Seg(n).sngPow1.ToString("#0.0")
                     Text_Stimulus_Power2.Text = .Seg(n).sngPow2.ToString("#0.0")
-                    Text_Stimulus_Settling.Text = .Seg(n).sngStlTime.ToString("#0.00")
+                    ' The board holds settling in seconds; the box shows ms.
+                    Text_Stimulus_Settling.Text = (.Seg(n).sngStlTime * 1000).ToString("#0.00")
                     ' The item is worded as Make_CmbBox_Rbw_List words it: 1500 gives "1.5kHz".
                     Dim rbw As Single = .Seg(n).sngRbw
                     Dim unit As String = "Hz"
@@ -122,7 +123,7 @@ Partial Public Class frmMain
             .Seg(n).lngPntN = Convert.ToInt32(Text_Stimulus_Point.Text)
             .Seg(n).sngPow1 = Convert.ToSingle(Text_Stimulus_Power1.Text)
             .Seg(n).sngPow2 = If(Chk_Pow2.Checked, Convert.ToSingle(Text_Stimulus_Power2.Text), .Seg(n).sngPow1)
-            .Seg(n).sngStlTime = Convert.ToSingle(Text_Stimulus_Settling.Text)
+            .Seg(n).sngStlTime = Convert.ToSingle(Text_Stimulus_Settling.Text) / 1000
             ' The RBW item is read as frmDld reads it: "1.5kHz" gives 1500.
             Dim rbw As Single = CSng(Val(CmbBox_Rbw.Text))
             If Mid(CmbBox_Rbw.Text, Len(CmbBox_Rbw.Text) - 2, 1) = "k" Then rbw *= 1000.0F
