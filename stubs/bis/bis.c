@@ -410,6 +410,12 @@ int BisMeasAct(int id, int ch)
     BOARD(id);
     if (ch < 1 || ch > NCH) DONE(ERR_ILLEGAL);
     b->act = ch;
+    /* The sweep runs on the active channel: a sweep of another channel ends here. */
+    if (b->sweeping && b->sch != ch) {
+        b->sweeping = 0;
+        b->coll = -1;
+        if (b->cont) start_sweep(b, 0, b->ch[ch - 1].npts - 1);
+    }
     DONE(0);
 }
 
