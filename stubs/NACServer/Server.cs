@@ -45,7 +45,7 @@ namespace NACServerStandIn
             return (msg == WM_KEYDOWN || msg == WM_CHAR) && wParam == VK_RETURN;
         }
 
-        /// <summary>Takes the title off the register; the program stops answering.</summary>
+        /// <summary>Takes the title off the register and stops answering.</summary>
         public void Unregister()
         {
             lock (this)
@@ -53,6 +53,7 @@ namespace NACServerStandIn
                 if (file == null) return;
                 File.Delete(file);
                 file = null;
+                listener.Stop(); // ends Serve, so the program can end
             }
         }
 
@@ -62,7 +63,7 @@ namespace NACServerStandIn
             {
                 TcpClient client;
                 try { client = listener.AcceptTcpClient(); }
-                catch (SocketException) { return; }
+                catch (Exception) { return; }
                 using (client)
                 using (var stream = client.GetStream())
                 {
@@ -94,6 +95,7 @@ namespace NACServerStandIn
         readonly Dictionary<long, int[]> boards = new Dictionary<long, int[]>(); // board -> {ref, pi}
         readonly bool debug;
         readonly ListBox list = new ListBox { Dock = DockStyle.Fill };
+        readonly ListBox log = new ListBox { Dock = DockStyle.Bottom, Height = 100 };
         readonly Window window;
         volatile bool ready;
         Window notice;
@@ -108,6 +110,7 @@ namespace NACServerStandIn
             StartPosition = FormStartPosition.Manual;
             Location = new Point(40, 320); // below the samples' window where no window manager places it
             Controls.Add(list);
+            if (debug) { ClientSize = new Size(420, 300); Controls.Add(log); }
             Shown += (s, e) => { ShowBoards(); ready = true; };
             FormClosed += (s, e) => { window.Unregister(); if (notice != null) notice.Unregister(); };
             window = new Window(title, Proc);
@@ -137,7 +140,7 @@ namespace NACServerStandIn
                     default: reply = 0; break;
                 }
             }
-            if (debug) Console.WriteLine("msg 0x{0:X} wParam {1} lParam {2} -> {3}", msg, wParam, lParam, reply);
+            if (debug) Ui(() => log.Items.Add(string.Format("msg 0x{0:X} wParam {1} lParam {2} -> {3}", msg, wParam, lParam, reply)));
             return reply;
         }
 
@@ -213,23 +216,23 @@ namespace NACServerStandIn
         }
 
         /// <summary>
-        /// /N serves board N alone under the title " #N"; /d or -d logs each message. NAC_BOARDS
+        /// /N serves board N alone under the title " #N"; /d or -d lists each message it answers. NAC_BOARDS
         /// gives the number of boards installed (default 2).
         /// </summary>
         [STAThread]
         static void Main(string[] args)
         {
-            long board = -1;
+            long board = -1, n;
             bool debug = false;
             foreach (string a in args)
             {
                 if (a == "/d" || a == "-d") debug = true;
-                else if (a.StartsWith("/")) long.TryParse(a.Substring(1), out board);
+                else if (a.StartsWith("/") && long.TryParse(a.Substring(1), out n)) board = n;
             }
             int count;
             if (!int.TryParse(Environment.GetEnvironmentVariable("NAC_BOARDS"), out count)) count = 2;
             var numbers = new List<long>();
-            for (long n = 0; n < count; n++)
+            for (n = 0; n < count; n++)
                 if (board < 0 || board == n) numbers.Add(n);
             string title = "Network Analyzer Control Server" + (IntPtr.Size == 8 ? " (x64)" : "") + (board >= 0 ? " #" + board : "");
             Application.Run(new ServerForm(title, numbers, debug));
