@@ -264,9 +264,10 @@ Module MdlFiles
                 writer.WriteLine(String.Format("{0},{1},{2}", KeyWdTbl(ReadItem._CAL_status).word, cnvOnOff(intResult), strstat))  'CAL状態(Leap)
                 writer.WriteLine(String.Format("{0},{1}", KeyWdTbl(ReadItem._CAL_Method).word, cnvMethod(Bna(BdId).Cal.Method)))
                 writer.WriteLine(String.Format("{0},{1}", KeyWdTbl(ReadItem._Sweep_Time).word, Bna(BdId).Sweep.Time))
-                ' The last cell is the Radio_Dist Boolean, written as True or False so that CBool
-                ' can parse it on load.
-                writer.WriteLine(String.Format("{0},{1},{2},{3}", KeyWdTbl(ReadItem._Electrical).word, cnvOnOff(Bna(BdId).ElecLen.OnOff), Bna(BdId).ElecLen.Time, frmElecLength.Radio_Dist.Checked))
+                ' The last cell is the Dist/Time choice that the electrical correction dialog keeps in
+                ' the INI file (True: distance), written as True or False so that CBool can parse it on
+                ' load. The dialog is opened as its own instance, not as frmElecLength's default one.
+                writer.WriteLine(String.Format("{0},{1},{2},{3}", KeyWdTbl(ReadItem._Electrical).word, cnvOnOff(Bna(BdId).ElecLen.OnOff), Bna(BdId).ElecLen.Time, CBool(Ini.GetProfileString("EXECLENGTH", "DISTANCE", True))))
                 writer.WriteLine(String.Format("{0},{1}", KeyWdTbl(ReadItem._Aperture).word, Bna(BdId).Trc.Aperture)) ''v4.13Add
                 writer.WriteLine(String.Format("{0},{1}", KeyWdTbl(ReadItem._C0_Freq).word, Current.EquivalentFMHz)) ''v4.14Add
                 writer.WriteLine(String.Format("{0},{1}", KeyWdTbl(ReadItem._Number_of_Freq_Segment).word, Bna(BdId).SegCounts))
@@ -611,7 +612,7 @@ Module MdlFiles
             Bna(BdId).ElecLen.OnOff = Temp_Elc_Status
             Bna(BdId).ElecLen.Time = Temp_Elc_DistTime
 
-            frmElecLength.Radio_Dist.Checked = Temp_Elc_Dist
+            Ini.WriteProfileString("EXECLENGTH", "DISTANCE", Temp_Elc_Dist)
 
             ' CInt rounds half to even, e.g. 2.5 gives 2 and 3.5 gives 4.
             Bna(BdId).Trc.Aperture = CInt(Temp_Aperture)
