@@ -13,8 +13,11 @@ for proj in stubs/*/*.*proj */src/*.*proj */tests/*.*proj; do
   dotnet build "$proj" -nologo -v q -clp:ErrorsOnly
 done
 
-runner=$(ls "${NUGET_PACKAGES:-$HOME/.nuget/packages}"/xunit.runner.console/2.9.3/tools/net48/xunit.console.exe)
+# A copy of the runner of its own, so the settings files the programs keep beside their exe
+# (Application.ExecutablePath is the runner's) belong to this run alone.
 results=$(mktemp -d)
+cp -r "${NUGET_PACKAGES:-$HOME/.nuget/packages}"/xunit.runner.console/2.9.3/tools/net48 "$results/runner"
+runner=$results/runner/xunit.console.exe
 status=0
 for dll in */tests/bin/Debug/net48/*.Tests.dll; do
   name=$(basename "$dll" .dll)
