@@ -22,7 +22,7 @@ status=0
 for dll in */tests/bin/Debug/net48/*.Tests.dll; do
   name=$(basename "$dll" .dll)
   echo "== test $name"
-  (cd "$(dirname "$dll")" && xvfb-run -a mono "$runner" "$(basename "$dll")" -noshadow -nologo \
+  (cd "$(dirname "$dll")" && timeout 1200 xvfb-run -a mono "$runner" "$(basename "$dll")" -noshadow -nologo \
      -xml "$results/$name.xml") || status=1
 done
 count() { cat "$results"/*.xml | grep -o '<assembly [^>]*' | grep -o " \($1\)=\"[0-9]*\"" | grep -o '[0-9]*' | awk '{ n += $1 } END { print n + 0 }'; }
