@@ -1,5 +1,4 @@
 Imports System.IO
-Imports System.Reflection
 
 ''' <summary>
 ''' The dialogs and the settings sheet against the board stand-in, opened from the running main
@@ -7,20 +6,9 @@ Imports System.Reflection
 ''' </summary>
 Public Class DialogTests
 
-    Private Shared Function Ctl(Of T As Control)(frm As Form, name As String) As T
-        Return CType(frm.Controls.Find(name, True)(0), T)
-    End Function
-
     ''' <summary>Raises Click as the mouse does; a check box or radio button also changes state.</summary>
     Private Shared Sub Hit(frm As Form, name As String)
-        GetType(Control).GetMethod("OnClick", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(Ctl(Of Control)(frm, name), {EventArgs.Empty})
-    End Sub
-
-    ''' <summary>Types text into a box and presses Enter.</summary>
-    Private Shared Sub Enter(frm As Form, name As String, text As String)
-        Dim tb As Control = Ctl(Of Control)(frm, name)
-        tb.Text = text
-        GetType(Control).GetMethod("OnKeyDown", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(tb, {New KeyEventArgs(Keys.Enter)})
+        Raise(Ctl(Of Control)(frm, name), "OnClick", EventArgs.Empty)
     End Sub
 
     Private Shared Function Opened(Of T As Form)() As T
@@ -44,11 +32,7 @@ Public Class DialogTests
         For Each f As Form In Application.OpenForms.Cast(Of Form)().Reverse().ToList()
             f.Close()
         Next
-        For i As Integer = 0 To Bna.Length - 1
-            If Bna(i) IsNot Nothing Then Bna(i).Close()
-            Bna(i) = Nothing
-        Next
-        BdId = 0
+        CloseBoards()
         Environment.SetEnvironmentVariable("BIS_PRODUCT", Nothing)
     End Sub
 

@@ -1,4 +1,3 @@
-Imports System.Reflection
 Imports System.Threading
 
 ''' <summary>
@@ -7,24 +6,8 @@ Imports System.Threading
 ''' </summary>
 Public Class MainWindowTests
 
-    Private Shared Function Ctl(Of T As Control)(frm As Form, name As String) As T
-        Return CType(frm.Controls.Find(name, True)(0), T)
-    End Function
-
     Private Shared Sub Click(frm As Form, name As String)
         Ctl(Of Button)(frm, name).PerformClick()
-    End Sub
-
-    ''' <summary>Raises an event of a control as a user action does (OnClick, OnKeyDown, ...).</summary>
-    Private Shared Sub Raise(c As Control, method As String, e As EventArgs)
-        GetType(Control).GetMethod(method, BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(c, {e})
-    End Sub
-
-    ''' <summary>Types text into a box and presses Enter.</summary>
-    Private Shared Sub Enter(frm As Form, name As String, text As String)
-        Dim tb As Control = Ctl(Of Control)(frm, name)
-        tb.Text = text
-        Raise(tb, "OnKeyDown", New KeyEventArgs(Keys.Enter))
     End Sub
 
     Private Shared Sub Pump(ms As Integer)
@@ -65,11 +48,7 @@ Public Class MainWindowTests
     Private Shared Sub Finish(frm As frmMain)
         StopDisplay(frm)
         frm.Close()
-        For i As Integer = 0 To Bna.Length - 1
-            If Bna(i) IsNot Nothing Then Bna(i).Close()
-            Bna(i) = Nothing
-        Next
-        BdId = 0
+        CloseBoards()
     End Sub
 
     <Fact>
