@@ -54,6 +54,25 @@ Public Class NACServerCtrl
         End If
     End Function
     ''' <summary>
+    ''' Polls up to 32 times with 100 ms between tries, about 3.2 s at most, for the window with
+    ''' the title. Returns its handle, or 0 if it did not appear.
+    ''' </summary>
+    Private Function WaitForWindow(ByVal title As String) As Integer
+        Dim objHandle As Integer
+        Dim j As Integer
+
+        While objHandle = 0
+            ' find NACServer.exe
+            objHandle = FindWindow(vbNullString, title)
+            Call Sleep(100)
+            If j > 30 Then
+                Exit While
+            End If
+            j = j + 1
+        End While
+        WaitForWindow = objHandle
+    End Function
+    ''' <summary>
     ''' Returns -1 when the server window exists afterwards and 0 otherwise. The return is also 0
     ''' when the executable is missing or the pointer size is neither 4 nor 8 bytes. No launch
     ''' happens if a window with the title is already open.
@@ -103,17 +122,7 @@ Public Class NACServerCtrl
             Call Shell("NACServer.exe", AppWinStyle.NormalNoFocus)
             Call changeDir(SaveDir)
 
-            ' Polls up to 32 times with 100 ms between tries, about 3.2 s at most. After that,
-            ' objHandle may still be 0.
-            While objHandle = 0
-                ' find NACServer.exe
-                objHandle = FindWindow(vbNullString, serverTitle)
-                Call Sleep(100)
-                If j > 30 Then
-                    Exit While
-                End If
-                j = j + 1
-            End While
+            objHandle = WaitForWindow(serverTitle)
 
             ' A window titled "NACServer" is taken to be a start-up message box. It is brought
             ' forward and dismissed with Enter, and the keystroke goes to whichever window holds
@@ -160,7 +169,6 @@ Public Class NACServerCtrl
         Dim SaveDir As String
         Dim objHandle As Integer
         Dim compHandle As Integer
-        Dim j As Integer
 
         ret = 0
 
@@ -190,15 +198,7 @@ Public Class NACServerCtrl
                 Call Shell("NACServer.exe", AppWinStyle.NormalNoFocus)
             End If
             Call changeDir(SaveDir)
-            ' Polls, as StartUp does, up to 32 times with 100 ms between tries.
-            While objHandle = 0
-                objHandle = FindWindow(vbNullString, serverTitle)
-                Call Sleep(100)
-                If j > 30 Then
-                    Exit While
-                End If
-                j = j + 1
-            End While
+            objHandle = WaitForWindow(serverTitle)
 
             compHandle = FindWindow(vbNullString, "NACServer")
             If compHandle <> 0 Then
@@ -229,7 +229,6 @@ Public Class NACServerCtrl
         Dim SaveDir As String
         Dim objHandle As Integer
         Dim compHandle As Integer
-        Dim j As Integer
 
         ret = 0
 
@@ -256,15 +255,7 @@ Public Class NACServerCtrl
             Call Shell("NACServer.exe" & "  " & "/" & CStr(BdNo), AppWinStyle.NormalNoFocus)
 
             Call changeDir(SaveDir)
-            ' Polls, as StartUp does, up to 32 times with 100 ms between tries.
-            While objHandle = 0
-                objHandle = FindWindow(vbNullString, serverTitle)
-                Call Sleep(100)
-                If j > 30 Then
-                    Exit While
-                End If
-                j = j + 1
-            End While
+            objHandle = WaitForWindow(serverTitle)
 
             compHandle = FindWindow(vbNullString, "NACServer")
             If compHandle <> 0 Then
@@ -294,7 +285,6 @@ Public Class NACServerCtrl
         Dim SaveDir As String
         Dim objHandle As Integer
         Dim compHandle As Integer
-        Dim j As Integer
 
         ret = 0
 
@@ -324,15 +314,7 @@ Public Class NACServerCtrl
                 Call Shell("NACServer.exe" & "  " & "/" & CStr(BdNo), AppWinStyle.NormalNoFocus)
             End If
             Call changeDir(SaveDir)
-            ' Polls, as StartUp does, up to 32 times with 100 ms between tries.
-            While objHandle = 0
-                objHandle = FindWindow(vbNullString, serverTitle)
-                Call Sleep(100)
-                If j > 30 Then
-                    Exit While
-                End If
-                j = j + 1
-            End While
+            objHandle = WaitForWindow(serverTitle)
 
             compHandle = FindWindow(vbNullString, "NACServer")
             If compHandle <> 0 Then
