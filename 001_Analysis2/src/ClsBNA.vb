@@ -2738,12 +2738,12 @@ Public Class ClsBNA
                     ' and 5 leave CnvG and CnvB unchanged.
                     Select Case bna.ZConversion
                         Case 2, 4
-                            Array.Copy(bna.Trc.UdtReal.Data, bna.Trc.CnvG.Data, last)
-                            Array.Copy(bna.Trc.UdtImag.Data, bna.Trc.CnvB.Data, last)
+                            Array.Copy(bna.Trc.UdtReal.Data, bna.Trc.CnvG.Data, last + 1)
+                            Array.Copy(bna.Trc.UdtImag.Data, bna.Trc.CnvB.Data, last + 1)
                         Case 3
-                            make_YRefl(0, last, bna.Z0, bna.Trc.DatReal.Data, bna.Trc.DatImag.Data, bna.Trc.CnvG.Data, bna.Trc.CnvB.Data)
+                            make_YRefl(0, last + 1, bna.Z0, bna.Trc.DatReal.Data, bna.Trc.DatImag.Data, bna.Trc.CnvG.Data, bna.Trc.CnvB.Data)
                         Case 1
-                            make_YTrans(0, last, bna.Z0, bna.Trc.DatReal.Data, bna.Trc.DatImag.Data, bna.Trc.CnvG.Data, bna.Trc.CnvB.Data)
+                            make_YTrans(0, last + 1, bna.Z0, bna.Trc.DatReal.Data, bna.Trc.DatImag.Data, bna.Trc.CnvG.Data, bna.Trc.CnvB.Data)
                     End Select
                 End If
                 If bna.Lcl_Abort Then

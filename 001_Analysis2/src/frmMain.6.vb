@@ -301,6 +301,8 @@ Partial Public Class frmMain
         If Current.MkrActiveNum > 0 Then
             Select Case e.Button
                 Case Windows.Forms.MouseButtons.Left
+                    ' After the inset swap this box shows the polar chart: no marker position.
+                    If pict1 IsNot PictBox_Rectangular Then Exit Select
                     If Chk_Compensate.Checked Then  '20160630
                         ' In compensate mode the clicked position keeps its fraction. Otherwise it
                         ' is rounded with CInt.

@@ -130,7 +130,7 @@ Partial Public Class frmMain
         Bna(BdId).Fetch.TgtSearch(0, Bna(BdId).SegPoints - 1, Bna(BdId).Trc.UdtImag, 0, x, y)
 
         Current.Mkr(Current.MkrActiveNum).Posi = x
-
+        Get_stim()
     End Sub
 
     Public Sub Lcl_Text_KeyPress_Check1(e As System.Windows.Forms.KeyPressEventArgs)

@@ -228,15 +228,21 @@ Public Class MainWindowTests
             Click(frm, "Btn_Trigger_Single")
             Pump(300)
             StopDisplay(frm)
-            Dim r As Double = Bna(0).Trc.UdtReal.Data(100), x As Double = Bna(0).Trc.UdtImag.Data(100)
-            Assert.Equal(r / (r * r + x * x), Bna(0).Trc.CnvG.Data(100), 1.0E-07)
-            Assert.Equal(-x / (r * r + x * x), Bna(0).Trc.CnvB.Data(100), 1.0E-07)
+            ' The last point is converted too.
+            For Each i As Integer In {100, 200}
+                Dim r As Double = Bna(0).Trc.UdtReal.Data(i), x As Double = Bna(0).Trc.UdtImag.Data(i)
+                Assert.Equal(r / (r * r + x * x), Bna(0).Trc.CnvG.Data(i), 1.0E-07)
+                Assert.Equal(-x / (r * r + x * x), Bna(0).Trc.CnvB.Data(i), 1.0E-07)
+            Next
         Finally
             Finish(frm)
         End Try
     End Sub
 
-    ''' <summary>A click on the inset makes the polar chart the main one; another swaps back.</summary>
+    ''' <summary>
+    ''' A click on the inset makes the polar chart the main one, where a left click places no
+    ''' marker; another click on the inset swaps back.
+    ''' </summary>
     <Fact>
     Public Sub PolarInsetSwapsTheCharts()
         Dim frm As frmMain = Connected()
@@ -246,6 +252,10 @@ Public Class MainWindowTests
             Raise(inset, "OnMouseClick", New MouseEventArgs(MouseButtons.Left, 1, 5, 5, 0))
             Assert.True(frm.dsp2.IsMainScreen)
             Assert.False(frm.dsp1.IsMainScreen)
+            Click(frm, "Btn_Mkr1")
+            Dim posi As Double = Current.Mkr(1).Posi
+            Raise(Ctl(Of Control)(frm, "PictBox_Rectangular"), "OnMouseClick", New MouseEventArgs(MouseButtons.Left, 1, 600, 100, 0))
+            Assert.Equal(posi, Current.Mkr(1).Posi)
             Pump(100)
             Raise(inset, "OnMouseClick", New MouseEventArgs(MouseButtons.Left, 1, 5, 5, 0))
             Assert.True(frm.dsp1.IsMainScreen)
@@ -284,6 +294,9 @@ Public Class MainWindowTests
             Assert.Equal(4433000.0, Current.Mkr(1).Freq)
             Assert.Equal("4.433", mkr.Text)
             frm.MaxToolStripMenuItem.PerformClick()
+            Assert.InRange(CDbl(mkr.Text), 4.4335, 4.4337)
+            Enter(frm, "Text_MkrFreq", "4.433")
+            frm.ImagToolStripMenuItem.PerformClick()
             Assert.InRange(CDbl(mkr.Text), 4.4335, 4.4337)
 
             ' To center moves the center to the marker and keeps the 20 kHz span.
