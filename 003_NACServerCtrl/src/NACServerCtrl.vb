@@ -38,7 +38,8 @@ Public Class NACServerCtrl
 
     ''' <summary>
     ''' Only the first character of the path is used as the drive letter, so the path must start
-    ''' with one (for example "C:\..."). An empty path changes nothing.
+    ''' with one (for example "C:\..."). Returns the folder it left, so that the caller can change
+    ''' back; an empty path changes nothing and is returned as it is.
     ''' </summary>
     Private Function changeDir(ByRef str_Renamed As String) As String
         Dim dirName As String
@@ -48,7 +49,7 @@ Public Class NACServerCtrl
             Call ChDrive(Mid(str_Renamed, 1, 1))
             Call ChDir(str_Renamed)
 
-            changeDir = str_Renamed
+            changeDir = dirName
         Else
             changeDir = str_Renamed
         End If

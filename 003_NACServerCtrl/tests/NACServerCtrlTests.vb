@@ -24,13 +24,14 @@ Public Class NACServerCtrlTests
         For b As Integer = 0 To 2
             nac.ShutDown2(b)
         Next
-        Directory.SetCurrentDirectory(startDir)
     End Sub
 
     <Fact>
     Public Sub StartUpStartsTheServerOnceAndShutDownStopsIt()
         Assert.Equal(0, nac.GetStatus())
         Assert.Equal(-1, nac.StartUp(path))
+        ' The caller is back in its own folder.
+        Assert.Equal(startDir, Directory.GetCurrentDirectory())
         Assert.Equal(1, nac.GetStatus())
         Assert.Equal(-1, nac.StartUp(path))
         Assert.Equal(-1, nac.ShutDown())
@@ -51,6 +52,7 @@ Public Class NACServerCtrlTests
     Public Sub BoardServersAnswerForTheirBoardOnly()
         Assert.Equal(-1, nac.StartUp3(path, 1))
         Assert.Equal(-1, nac.StartUp4(path, 2, "/d"))
+        Assert.Equal(startDir, Directory.GetCurrentDirectory())
         Assert.Equal(0, nac.GetStatus())
         Assert.Equal(1, nac.GetStatus2(2))
         Assert.Equal(0, nac.GetStatus2(0))

@@ -158,7 +158,7 @@ namespace NACServerStandIn
             return value;
         }
 
-        /// <summary>Shows the "NACServer" message window, which Enter closes.</summary>
+        /// <summary>Shows the "NACServer" message window, which OK and Enter close.</summary>
         void Notify(string text)
         {
             if (notice == null)
@@ -177,11 +177,12 @@ namespace NACServerStandIn
             {
                 if (noticeForm == null)
                 {
-                    var ok = new Button { Text = "OK", DialogResult = DialogResult.OK, Location = new Point(120, 60) };
+                    var ok = new Button { Text = "OK", Location = new Point(120, 60) };
                     noticeForm = new Form { Text = "NACServer", ClientSize = new Size(320, 100), AcceptButton = ok,
                         StartPosition = FormStartPosition.Manual, Location = new Point(500, 320) };
                     noticeForm.Controls.Add(new Label { Name = "text", AutoSize = true, Location = new Point(12, 20) });
                     noticeForm.Controls.Add(ok);
+                    ok.Click += (s, e) => ok.FindForm().Close();
                     noticeForm.FormClosed += (s, e) => { CloseNotice(current); noticeForm = null; };
                     noticeForm.Show(this);
                 }
