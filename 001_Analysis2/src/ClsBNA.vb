@@ -699,7 +699,8 @@ Public Class ClsBNA
         If (System.Net.IPAddress.TryParse(ipadrs, clientIPaddress)) Then
             Ipadr = ipadrs
         Else
-            Ipadr = System.Convert.ToString(wk_str)
+            ' The reply is written into a buffer of wk_str's length (81 characters).
+            Ipadr = Space(wk_str.Length)
             er = BisGetIpStr(ipadrs, Ipadr)
         End If
 
@@ -723,7 +724,7 @@ Public Class ClsBNA
 
             If 0 < er Then Return er
 
-            Identx = System.Convert.ToString(wk_str)
+            Identx = Space(wk_str.Length)
             er = QrySystIden(Lcl_lngPID, Identx)
             IdenInfo = New StructIdent(Identx, FileVersionInfo.GetVersionInfo("bis.dll"))
 
@@ -1714,7 +1715,6 @@ Public Class ClsBNA
                 If 1 < segCnt Then
                     segs(0) = bna.Cal.ForCalSeg(calDLDsegn)
                     calPts = segs(0).lngPntN
-                    Array.Copy(bna.Cal.ForCalSegInfoTbl, calDLDsegn, segTbl, 0, calPts)
                     For i As Integer = 0 To calDLDsegn - 1
                         ' The data offset is the sum of the point counts of the preceding snapshot
                         ' segments. With segments of 101 and 201 points and calDLDsegn 1, the
@@ -1722,12 +1722,14 @@ Public Class ClsBNA
                         ' each point is a re/im pair.
                         offset = offset + bna.Cal.ForCalSeg(i).lngPntN
                     Next
+                    ' The segment table has one entry a point, so it is read from the same offset.
+                    Array.Copy(bna.Cal.ForCalSegInfoTbl, offset, segTbl, 0, calPts)
                     count = calPts
                 Else
                     segs(0) = bna.Cal.ForCalSeg(0)
                     Array.Copy(bna.Cal.ForCalSegInfoTbl, 0, segTbl, 0, calPts)
                     offset = 0
-                    count = calPts - 1
+                    count = calPts
                 End If
                 If meth = 0 Then
                     Array.Copy(bna.Cal.ForCalBuf1, offset * 2, buf1, 0, count * 2)
@@ -1752,9 +1754,9 @@ Public Class ClsBNA
                 ' written.
                 bna.Cal.Delete()
                 If meth = 0 Then
-                    bna.Cal.SetCalData(buf1, count * 2)
+                    bna.Cal.SetCalData(buf1, count)
                 Else
-                    bna.Cal.SetCalData(buf1, buf2, buf3, count * 2)
+                    bna.Cal.SetCalData(buf1, buf2, buf3, count)
                 End If
                 segTbl(0) = 0
                 bna.Cal.SetCalSegTbl(segTbl, calPts)
@@ -2077,7 +2079,7 @@ Public Class ClsBNA
                 Else
                     lo = CInt(Math.Floor(tgt_point))
                     Dim hi As Integer = CInt(Math.Ceiling(tgt_point))
-                    Dim fr As Single
+                    Dim fr As Double
                     If lo <> hi Then
                         fr = interpolate(tgt_point, lo, hi, bna.Trc.FreqTbl(lo), bna.Trc.FreqTbl(hi))
                     Else
@@ -2466,7 +2468,7 @@ Public Class ClsBNA
             Return ret
         End Function
 
-        Private Function interpolate(ByVal tgt As Double, ByVal y0 As Single, ByVal y1 As Single, ByVal x0 As Double, ByVal x1 As Double) As Double
+        Private Function interpolate(ByVal tgt As Double, ByVal y0 As Double, ByVal y1 As Double, ByVal x0 As Double, ByVal x1 As Double) As Double
             ' Linear map from the y range to the x range. For example, tgt 150, y0 100, y1 200, x0
             ' 3 and x1 4 give 3.5. y0 = y1 divides by zero.
             Dim ret As Double = x0 + (tgt - y0) / (y1 - y0) * (x1 - x0)
@@ -2529,9 +2531,7 @@ Public Class ClsBNA
 
         Public Property Aperture() As Integer
             Get
-                Dim cont As Integer
-                QryInitCont(bna.Lcl_lngPID, cont)
-                Return cont
+                Return bna.Trc.Aperture
             End Get
             Set(ByVal value As Integer)
                 If value < 1 Then
@@ -2542,7 +2542,6 @@ Public Class ClsBNA
                 ' Clamped to 1..50 and kept in Trc.Aperture, which make_delay reads as a
                 ' percentage of the points.
                 bna.Trc.Aperture = value
-                BisInitCont(bna.Lcl_lngPID, value)
             End Set
         End Property
 

@@ -301,8 +301,8 @@ Module MdlFiles
                 End If
             End Using
         Catch ex As Exception
-            ' After a failure the sheet stays partly written. The error only goes to the console.
-            Console.WriteLine(ex.Message)
+            ' After a failure the sheet stays partly written, and the user is told.
+            MessageBox.Show(ex.Message, "FILE WRITE ERROR", MessageBoxButtons.OK, MessageBoxIcon.Hand)
         End Try
     End Sub
 
@@ -385,8 +385,9 @@ Module MdlFiles
         ' Slots 1..6 are used and slot 0 stays at its default. Markers missing from the sheet stay
         ' inactive.
         Dim Temp_Mkr(6) As structMkr
-        ' Any parse or lookup failure jumps to the empty Catch. If it happens while reading,
-        ' nothing below is applied. If it happens while applying, the earlier assignments stay.
+        ' Any parse or lookup failure jumps to the Catch, which tells the user. If it happens while
+        ' reading, nothing below is applied. If it happens while applying, the earlier assignments
+        ' stay.
         Try
             ' This reads with StreamReader's default encoding, not the Shift_JIS used by
             ' FileStore. Only plain ASCII text is sure to read back unchanged.
@@ -624,11 +625,10 @@ Module MdlFiles
             If Bna(BdId).Sweep.OnOff = 0 Then
                 Bna(BdId).Sweep.RecallFlg = True
             End If
-            ' Only a product cell exactly equal to R3760 restores user kit 2 and port extension;
-            ' anything else restores the user kit 1 values. If the sheet has no product row,
-            ' Temp_Product is Nothing. This call then throws, and the empty Catch ends the
-            ' restore.
-            If Temp_Product.Equals("R3760") Then
+            ' A product cell containing R3760, as FileStore tests it, restores user kit 2 and port
+            ' extension; anything else restores the user kit 1 values. If the sheet has no product
+            ' row, Temp_Product is Nothing. This call then throws, and the Catch ends the restore.
+            If Temp_Product.Contains("R3760") Then
                 Bna(BdId).Cal.CalKitType = CInt(cnvCalKitType(Temp_CalKitType))
                 Bna(BdId).Cal.CalKitConn = CInt(cnvCalKitConn(Temp_CalKitConn))
                 Bna(BdId).PortExt.OnOff = CInt(Temp_ElcenPort)
@@ -729,6 +729,7 @@ Module MdlFiles
             End If
             '--------------------------------------------------------------------(v4.07 END)
         Catch ex As Exception
+            MessageBox.Show(ex.Message, "FILE READ ERROR", MessageBoxButtons.OK, MessageBoxIcon.Hand)
         End Try
     End Sub
 

@@ -98,8 +98,8 @@ Public Class frmCalibrations
             Bna(BdId).Cal.ExeOpen()
         End If
         ' The step has already run on the selected channel. Each checked box's text gives a
-        ' channel number, e.g. "CH3" -> 3. The step runs after Ch is switched to it, and only when
-        ' Ch is not already that number.
+        ' channel number, e.g. "CH3" -> 3. The step runs after Ch is switched to it, for every
+        ' channel but the selected one.
         If Chk_CalCollectively.Checked Then
             Dim After_Ch As Integer
             Dim Before_Ch As Integer = Bna(BdId).Ch
@@ -107,7 +107,7 @@ Public Class frmCalibrations
                 Dim Re As New Regex("[^0-9]")
                 If ChkBox.Checked Then
                     After_Ch = Integer.Parse(Re.Replace(ChkBox.Text, ""))
-                    If Bna(BdId).Ch <> After_Ch Then
+                    If Before_Ch <> After_Ch Then
                         Bna(BdId).Ch = After_Ch
                         If CmbBox_Cal.SelectedIndex = 0 Then
                             Bna(BdId).Cal.ExeNormalize()
@@ -141,7 +141,7 @@ Public Class frmCalibrations
                 Dim Re As New Regex("[^0-9]")
                 If ChkBox.Checked Then
                     After_Ch = Integer.Parse(Re.Replace(ChkBox.Text, ""))
-                    If Bna(BdId).Ch <> After_Ch Then
+                    If Before_Ch <> After_Ch Then
                         Bna(BdId).Ch = After_Ch
                         Bna(BdId).Cal.ExeShort()
                     End If
@@ -167,7 +167,7 @@ Public Class frmCalibrations
                 Dim Re As New Regex("[^0-9]")
                 If ChkBox.Checked Then
                     After_Ch = Integer.Parse(Re.Replace(ChkBox.Text, ""))
-                    If Bna(BdId).Ch <> After_Ch Then
+                    If Before_Ch <> After_Ch Then
                         Bna(BdId).Ch = After_Ch
                         Bna(BdId).Cal.ExeLoad()
                     End If
@@ -193,7 +193,7 @@ Public Class frmCalibrations
                 Dim Re As New Regex("[^0-9]")
                 If ChkBox.Checked Then
                     After_Ch = Integer.Parse(Re.Replace(ChkBox.Text, ""))
-                    If Bna(BdId).Ch <> After_Ch Then
+                    If Before_Ch <> After_Ch Then
                         Bna(BdId).Ch = After_Ch
                         Bna(BdId).Cal.ExeDone()
                     End If
@@ -215,7 +215,7 @@ Public Class frmCalibrations
             c.Enabled = Chk_CalCollectively.Checked
         Next
         If Chk_CalCollectively.Checked Then
-            If MessageBox.Show("All channels are current calibration method will be. \nAnd Clear calibration.", "Calibration", MessageBoxButtons.YesNo, MessageBoxIcon.Information) = Windows.Forms.DialogResult.Yes Then
+            If MessageBox.Show("All channels are current calibration method will be." & vbCrLf & "And Clear calibration.", "Calibration", MessageBoxButtons.YesNo, MessageBoxIcon.Information) = Windows.Forms.DialogResult.Yes Then
                 Dim After_Ch As Integer
                 Dim Before_Ch As Integer = Bna(BdId).Ch
                 ' Read from the channel selected now, then copied to every other channel below.

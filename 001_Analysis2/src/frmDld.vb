@@ -79,9 +79,10 @@ Public Class frmDld
 
         Const org_ch As Integer = 1
         Const set_ch1 As Integer = dldCh
-        ' Read before anything is changed, so non-numeric text throws here with the buttons and
-        ' channels untouched. This is the only place the SegNo box is read.
-        Dim segNo As Integer = Convert.ToInt32(Text_DLD_SegNo.Text)
+        ' Read before anything is changed, so an empty or non-numeric box ends here with the
+        ' buttons and channels untouched. This is the only place the SegNo box is read.
+        Dim segNo As Integer
+        If Not Integer.TryParse(Text_DLD_SegNo.Text, segNo) Then Exit Sub
 
         '測定条件設定
         Call SettingEnable(False)                               '設定ボタンをクリック完了まで押下不可にする
@@ -581,8 +582,6 @@ Public Class frmDld
 
         If sfd.ShowDialog() = DialogResult.OK Then
 
-            'スクリーンショットを取る/保存/クリップボード
-            SendKeys.SendWait("%{PRTSC}")      'Altキーを押しながらPrintScreenキーを押す
             Dim wkDir As String = Path.GetDirectoryName(sfd.FileName)
 
             Try
@@ -623,21 +622,9 @@ Public Class frmDld
 
             End Try
 
-            'クリップボードに取り込む
-            Dim data As IDataObject = Clipboard.GetDataObject()
-
-            '取得したデータがビットマップか調べる
-            If data IsNot Nothing AndAlso data.GetDataPresent(DataFormats.Bitmap) Then
-
-                'クリップボードからデータを取り出す
-                Dim bmp As Bitmap = DirectCast(data.GetData(DataFormats.Bitmap), Bitmap)
-                ' The image goes next to the CSV with the same base name. Nothing is saved if the
-                ' clipboard holds no bitmap.
-                Dim SaveName As String = wkDir & "\" & Path.GetFileNameWithoutExtension(sfd.FileName) & ".jpg"
-                bmp.Save(SaveName, System.Drawing.Imaging.ImageFormat.Jpeg)
-                bmp.Dispose()
-
-            End If
+            ' An image of this window goes next to the CSV with the same base name.
+            Dim SaveName As String = Path.Combine(wkDir, Path.GetFileNameWithoutExtension(sfd.FileName) & ".jpg")
+            frmMain.SaveControlImage(Me, SaveName)
         End If
 
     End Sub

@@ -170,7 +170,7 @@ Partial Public Class frmMain
                 Dim regexObj As New System.Text.RegularExpressions.Regex("[^0-9]")
                 If chk.Checked Then
                     chBuf = Integer.Parse(regexObj.Replace(chk.Text, ""))
-                    If Bna(BdId).Ch <> chBuf Then
+                    If orgch <> chBuf Then
                         Bna(BdId).Ch = chBuf
                         If CmbBox_Cal.SelectedIndex = 0 Then
                             Bna(BdId).Cal.ExeNormalize()
@@ -200,7 +200,7 @@ Partial Public Class frmMain
                 Dim regexObj As New System.Text.RegularExpressions.Regex("[^0-9]")
                 If chk.Checked Then
                     chBuf = Integer.Parse(regexObj.Replace(chk.Text, ""))
-                    If Bna(BdId).Ch <> chBuf Then
+                    If orgch <> chBuf Then
                         Bna(BdId).Ch = chBuf
                         Bna(BdId).Cal.ExeShort()
                     End If
@@ -226,7 +226,7 @@ Partial Public Class frmMain
                 Dim regexObj As New System.Text.RegularExpressions.Regex("[^0-9]")
                 If chk.Checked Then
                     chBuf = Integer.Parse(regexObj.Replace(chk.Text, ""))
-                    If Bna(BdId).Ch <> chBuf Then
+                    If orgch <> chBuf Then
                         Bna(BdId).Ch = chBuf
                         Bna(BdId).Cal.ExeLoad()
                     End If
@@ -255,7 +255,7 @@ Partial Public Class frmMain
                 Dim regexObj As New System.Text.RegularExpressions.Regex("[^0-9]")
                 If chk.Checked Then
                     chBuf = Integer.Parse(regexObj.Replace(chk.Text, ""))
-                    If Bna(BdId).Ch <> chBuf Then
+                    If orgch <> chBuf Then
                         Bna(BdId).Ch = chBuf
                         Bna(BdId).Cal.ExeDone()
                     End If

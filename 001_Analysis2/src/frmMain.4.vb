@@ -50,7 +50,9 @@ Partial Public Class frmMain
         Dim Freq As Double = 0
 
         Dim Segcount As Integer = Bna(BdId).SegCounts
-        Dim i As Int32 = Convert.ToInt32(Text_Stimulus_No.Text)
+        Dim i As Int32
+        ' A segment number that is no number, or no segment of a divided sweep, leaves the marker.
+        If Not Int32.TryParse(Text_Stimulus_No.Text, i) OrElse (Segcount > 1 AndAlso Segcount <= i) Then Exit Sub
 
         Dim lngSegLimit1 As Int32 = 0
         Dim lngSegLimit2 As Int32 = Bna(BdId).SegPoints

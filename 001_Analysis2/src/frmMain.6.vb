@@ -777,26 +777,15 @@ Partial Public Class frmMain
         sfname.CheckPathExists = True
 
         If sfname.ShowDialog = Windows.Forms.DialogResult.OK Then
-            ' Alt+PrintScreen puts an image of the active window on the clipboard. It runs before
-            ' the sweep is stopped and the CSV is written, and the clipboard is read only after
-            ' FileStore.
-            SendKeys.SendWait("%{PRTSC}")
             ' The sweep is switched off before FileStore. Get_stim runs again once the file and
             ' image are written.
             Bna(BdId).Sweep.OnOff = 0
             FileStore(sfname.FileName)
-            'clipboradの画像をjpgで保存
-            Dim data As IDataObject = Clipboard.GetDataObject
-            ' If no bitmap reached the clipboard, the CSV is still saved but no JPEG is written.
-            If data IsNot Nothing AndAlso data.GetDataPresent(DataFormats.Bitmap) Then
-                Dim bmp As Bitmap = DirectCast(data.GetData(DataFormats.Bitmap), Bitmap)
-                ' The JPEG goes in the CSV's folder and takes its base name. For example,
-                ' run_CH1.csv gets run_CH1.jpg beside it.
-                Dim namepic As String = System.IO.Path.GetDirectoryName(sfname.FileName) & "\" _
-                      & System.IO.Path.GetFileNameWithoutExtension(sfname.FileName) & ".jpg"
-                bmp.Save(namepic, System.Drawing.Imaging.ImageFormat.Jpeg)
-                bmp.Dispose()
-            End If
+            ' An image of the window is saved as JPEG in the CSV's folder with its base name. For
+            ' example, run_CH1.csv gets run_CH1.jpg beside it.
+            Dim namepic As String = System.IO.Path.Combine(System.IO.Path.GetDirectoryName(sfname.FileName), _
+                  System.IO.Path.GetFileNameWithoutExtension(sfname.FileName) & ".jpg")
+            SaveControlImage(Me, namepic)
             Get_stim()
 
         End If

@@ -46,8 +46,7 @@ Partial Public Class frmMain
     End Sub
     Private Sub Btn_Connection_Connect_MouseDown(sender As Object, e As System.Windows.Forms.MouseEventArgs) Handles Btn_Connection_Connect.MouseDown
         If Bna(BdId) Is Nothing Then Exit Sub
-        ' Only a right-click does anything: it copies an image of the active window to the
-        ' clipboard.
+        ' Only a right-click does anything: it copies an image of this window to the clipboard.
         If e.Button <> System.Windows.Forms.MouseButtons.Right Then Exit Sub
         Dim str As String = Btn_Connection_Connect.Text
         Dim color As System.Drawing.Color = Btn_Connection_Connect.ForeColor
@@ -59,10 +58,12 @@ Partial Public Class frmMain
         Threading.Thread.Sleep(300)
         Btn_Connection_Connect.ForeColor = color
         Btn_Connection_Connect.Text = str
-        ' The original text and color are repainted before Alt+PrintScreen is sent, so the
-        ' captured image shows the normal button.
+        ' The original text and color are repainted before the window is drawn into the image, so
+        ' it shows the normal button.
         Application.DoEvents()
-        SendKeys.SendWait("%{PRTSC}")
+        Dim bmp As New Bitmap(Me.Width, Me.Height)
+        Me.DrawToBitmap(bmp, New Rectangle(0, 0, Me.Width, Me.Height))
+        Clipboard.SetImage(bmp)
     End Sub
 
     Private Sub Btn_Calibration_Click(sender As Object, e As System.EventArgs) Handles Btn_Calibration.Click
@@ -72,6 +73,9 @@ Partial Public Class frmMain
 
     Private Sub Btn_DLD_Click(sender As Object, e As EventArgs) Handles Btn_DLD.Click
         If Bna(BdId) Is Nothing Then Exit Sub
+        ' A center box that holds no number opens nothing and leaves the display running.
+        Dim cfreq As Double
+        If Not Double.TryParse(Text_Stimulus_Center.Text, cfreq) Then Exit Sub
         ' The display thread is aborted, and Join waits until it has really ended before the delay
         ' form opens.
         If thrDisp IsNot Nothing Then
@@ -79,7 +83,6 @@ Partial Public Class frmMain
             thrDisp.Join()
         End If
 
-        Dim cfreq As Double = Convert.ToDouble(Text_Stimulus_Center.Text)
         ' Center text is in the unit chosen in the combo box. Indexes 0, 1 and 2 multiply by 1e9,
         ' 1e6 and 1e3; any other index leaves the value as typed. Example: 2.4 at index 0 gives
         ' 2.4e9 Hz.
@@ -676,13 +679,15 @@ Partial Public Class frmMain
             Dim lclDiv As Single = Convert.ToSingle(Text_Scale1_Div.Text)
             Dim lclPos As Integer = Convert.ToInt32(Text_Scale1_Posi.Text)
 
-            ' Scrolling toward the user (negative delta) raises ref by 0.1. The text value is sent
-            ' without the unit scaling the key handlers use, and the box is not rewritten.
+            ' Scrolling toward the user (negative delta) raises ref by 0.1 in the unit shown. A
+            ' visible unit box scales the shown values to base values, as the key handlers do.
             If e.Delta < 0 Then 'UP_KEY
                 lclRef = lclRef + 0.1F
             Else 'DOWN_KEY
                 lclRef = lclRef - 0.1F
             End If
+            If CmbBox_Scale1_Ref_Unit.Visible Then chg_scale_unit(lclRef, CmbBox_Scale1_Ref_Unit.SelectedIndex)
+            If CmbBox_Scale1_Div_Unit.Visible Then chg_scale_unit(lclDiv, CmbBox_Scale1_Div_Unit.SelectedIndex)
 
             ' With no instrument, Set_ScaleParam_to_BNA returns -1 and nothing is written.
             Set_ScaleParam_to_BNA(CmbBox_Trc1, lclRef, lclDiv, lclPos)

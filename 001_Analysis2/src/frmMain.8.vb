@@ -48,6 +48,9 @@ Partial Public Class frmMain
             Else
                 divValue -= 0.1F
             End If
+            ' A visible unit box scales the shown values to base values.
+            If CmbBox_Scale1_Ref_Unit.Visible Then chg_scale_unit(refValue, CmbBox_Scale1_Ref_Unit.SelectedIndex)
+            If CmbBox_Scale1_Div_Unit.Visible Then chg_scale_unit(divValue, CmbBox_Scale1_Div_Unit.SelectedIndex)
             ' If any of the three boxes fails to parse, the exception is swallowed and nothing is
             ' sent to the analyzer.
             Set_ScaleParam_to_BNA(CmbBox_Trc1, refValue, divValue, posiValue)
@@ -85,6 +88,8 @@ Partial Public Class frmMain
                         Case Keys.Down
                             posiValue -= 1
                     End Select
+                    If CmbBox_Scale1_Ref_Unit.Visible Then chg_scale_unit(refValue, CmbBox_Scale1_Ref_Unit.SelectedIndex)
+                    If CmbBox_Scale1_Div_Unit.Visible Then chg_scale_unit(divValue, CmbBox_Scale1_Div_Unit.SelectedIndex)
                     Set_ScaleParam_to_BNA(CmbBox_Trc1, refValue, divValue, posiValue)
                 Catch ex As Exception
                 End Try
@@ -105,6 +110,8 @@ Partial Public Class frmMain
             Else
                 posiValue -= 1
             End If
+            If CmbBox_Scale1_Ref_Unit.Visible Then chg_scale_unit(refValue, CmbBox_Scale1_Ref_Unit.SelectedIndex)
+            If CmbBox_Scale1_Div_Unit.Visible Then chg_scale_unit(divValue, CmbBox_Scale1_Div_Unit.SelectedIndex)
             Set_ScaleParam_to_BNA(CmbBox_Trc1, refValue, divValue, posiValue)
         Catch ex As Exception
         End Try

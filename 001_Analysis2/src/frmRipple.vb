@@ -74,9 +74,8 @@ Public Class frmRipple
             dim RipMin() As ClsBNA.ClsFetch.structRipple = Bna(BdId).Fetch.RplMin
             .ColumnCount = 5
             ' With AllowUserToAddRows at its default, RowCount includes the new-row placeholder;
-            ' MaxCt 3 gives 4 rows, three holding data. Min peaks past that row count are not
-            ' shown.
-            .RowCount = Current.Ripple.MaxCt + 1
+            ' the larger of MaxCt and MinCt, say 3, gives 4 rows, three holding data.
+            .RowCount = Math.Max(Current.Ripple.MaxCt, Current.Ripple.MinCt) + 1
             dim outIdx as Integer = 0
             For LoopCount As Integer = 0 To .RowCount - 1
                 If LoopCount < Current.Ripple.MaxCt Then

@@ -15,6 +15,42 @@ Public Class DialogTests
         Return Application.OpenForms.OfType(Of T)().Single()
     End Function
 
+    ''' <summary>
+    ''' Runs the action and answers the first window it opens (a message or a file dialog, whose
+    ''' .csv name is replaced by the given one) with its accept button; returns that window's title.
+    ''' </summary>
+    Private Shared Function Answer(action As Action, Optional fileName As String = Nothing) As String
+        Dim before As List(Of Form) = Application.OpenForms.Cast(Of Form)().ToList()
+        Dim title As String = Nothing
+        Dim timer As New Timer With {.Interval = 200}
+        AddHandler timer.Tick, Sub()
+                                   Dim f As Form = Application.OpenForms.Cast(Of Form)().FirstOrDefault(Function(o) Not before.Contains(o))
+                                   If f Is Nothing Then Exit Sub
+                                   timer.Stop()
+                                   title = f.Text
+                                   For Each c As Control In AllControls(f)
+                                       If fileName IsNot Nothing AndAlso c.Text.EndsWith(".csv") Then c.Text = fileName
+                                   Next
+                                   If f.AcceptButton IsNot Nothing Then f.AcceptButton.PerformClick() Else f.Close()
+                               End Sub
+        timer.Start()
+        Try
+            action()
+        Finally
+            timer.Stop()
+        End Try
+        Return title
+    End Function
+
+    Private Shared Iterator Function AllControls(parent As Control) As IEnumerable(Of Control)
+        For Each c As Control In parent.Controls
+            Yield c
+            For Each d As Control In AllControls(c)
+                Yield d
+            Next
+        Next
+    End Function
+
     ''' <summary>Shows the main window, connects board 0 (reporting the given product) and presets it.</summary>
     Private Shared Function Main(Optional product As String = Nothing) As frmMain
         Environment.SetEnvironmentVariable("BIS_PRODUCT", product)
@@ -233,10 +269,23 @@ Public Class DialogTests
             Ctl(Of ComboBox)(frm, "CmbBox_Conv").SelectedIndex = 2
             Bna(0).Cal.ExeNormalize()
             Bna(0).Cal.OnOff = 1
+            ' A center box that is no number opens nothing and keeps the display running.
+            Ctl(Of TextBox)(frm, "Text_Stimulus_Center").Text = ""
+            Hit(frm, "Btn_DLD")
+            Assert.Empty(Application.OpenForms.OfType(Of frmDld)())
+            Assert.True(frm.thrDisp.IsAlive)
+            frm.Get_stim()
             Hit(frm, "Btn_DLD")
             Dim dlg As frmDld = Opened(Of frmDld)()
             Assert.Equal("4.433619", Ctl(Of TextBox)(dlg, "Text_DLD_Cent").Text)
             Enter(dlg, "Text_DLD_Points", "6")
+            ' An emptied segment box sets nothing up.
+            Dim segNo As TextBox = Ctl(Of TextBox)(dlg, "Text_DLD_SegNo")
+            Dim seg As String = segNo.Text
+            segNo.Text = ""
+            Hit(dlg, "Btn_DLD_Settling")
+            Assert.True(Ctl(Of Button)(dlg, "Btn_DLD_Settling").Enabled)
+            segNo.Text = seg
             Hit(dlg, "Btn_DLD_Settling")
             Hit(dlg, "Btn_DLD_Meas")
             Dim ci() As Single = Bna(0).Trc.Dld_CI.Data
@@ -288,12 +337,15 @@ Public Class DialogTests
 
     ''' <summary>
     ''' Save settings then Load settings (after the preset the menu does): board and boxes return,
-    ''' calibration from the .bin beside the sheet, R3760 kit and port extension, the Time choice.
+    ''' calibration from the .bin beside the sheet, R3760 kit and port extension (a variant name
+    ''' of the model), the Time choice. The menu's save writes an image of the window beside the
+    ''' sheet; a sheet that cannot be written or read is reported.
     ''' </summary>
     <Fact>
     Public Sub SaveThenLoadGivesTheSameSettings()
-        Dim frm As frmMain = Main("R3760")
+        Dim frm As frmMain = Main("R3760A")
         Dim path As String = IO.Path.Combine(IO.Path.GetTempPath(), Guid.NewGuid().ToString("N") & ".csv")
+        Dim menuPath As String = IO.Path.ChangeExtension(path, ".menu.csv")
         Try
             Enter(frm, "Text_Stimulus_Span", "1")
             Enter(frm, "Text_Stimulus_Center", "4.4")
@@ -343,10 +395,19 @@ Public Class DialogTests
             Assert.Equal("4.4", Ctl(Of TextBox)(frm, "Text_Stimulus_Center").Text)
             Assert.True(Ctl(Of CheckBox)(frm, "Chk_Cal").Checked)
             Assert.Equal("Y: TRAN", Ctl(Of ComboBox)(frm, "CmbBox_Conv").Text)
+
+            Assert.StartsWith("Please select a file to save.", Answer(Sub() frm.SaveSettingsToolStripMenuItem.PerformClick(), menuPath))
+            Assert.True(File.Exists(IO.Path.ChangeExtension(menuPath, ".jpg")))
+            Assert.Equal("FILE WRITE ERROR", Answer(Sub() FileStore(IO.Path.Combine(path, "x.csv"))))
+            File.WriteAllLines(path, File.ReadAllLines(path).Where(Function(l) Not l.StartsWith("Number of Trace points")))
+            Assert.Equal("FILE READ ERROR", Answer(Sub() FileLoad(path)))
         Finally
             Finish()
-            File.Delete(path)
-            File.Delete(IO.Path.ChangeExtension(path, ".bin"))
+            For Each f As String In {path, menuPath}
+                For Each ext As String In {".csv", ".bin", ".jpg"}
+                    File.Delete(IO.Path.ChangeExtension(f, ext))
+                Next
+            Next
         End Try
     End Sub
 End Class

@@ -183,6 +183,10 @@ Public Class MainWindowTests
             Assert.Equal(0.5, Bna(0).Sweep.Time, 6)
             Enter(frm, "Text_Stimulus_Aperture", "5")
             Assert.Equal(5, Bna(0).Trc.Aperture)
+            ' The sweep's aperture is the same value, kept to 1..50; the sweep mode stays.
+            Bna(0).Sweep.Aperture = 60
+            Assert.Equal(50, Bna(0).Sweep.Aperture)
+            Assert.Equal(1, Bna(0).Sweep.OnOff)
         Finally
             Finish(frm)
         End Try
@@ -204,6 +208,12 @@ Public Class MainWindowTests
             Assert.Equal(-20.0F, Bna(0).Trc.Logmag.Ref)
             Click(frm, "Btn_Scale1_Auto")
             Assert.NotEqual(10.0F, Bna(0).Trc.Logmag.Pdiv)
+
+            ' A reference shown scaled (250 u) moves under the wheel by 0.1 of the unit shown.
+            Bna(0).Trc.Logmag.SetScale(0.00025F, 10, 100)
+            frm.Disp_ScaleParam()
+            Raise(Ctl(Of TextBox)(frm, "Text_Scale1_Ref"), "OnMouseWheel", New MouseEventArgs(MouseButtons.None, 0, 0, 0, -120))
+            Assert.InRange(Bna(0).Trc.Logmag.Ref, 0.00025005F, 0.00025015F)
         Finally
             Finish(frm)
         End Try
@@ -283,6 +293,10 @@ Public Class MainWindowTests
             Assert.InRange(CDbl(mkr.Text), 4.44, 4.445)
             Click(frm, "Btn_Marker_Zero_Deg")
             Assert.InRange(CDbl(mkr.Text), 4.4335, 4.4337)
+            ' With the segment box emptied 0 deg searches nothing.
+            Ctl(Of TextBox)(frm, "Text_Stimulus_No").Text = ""
+            Click(frm, "Btn_Marker_Zero_Deg")
+            Ctl(Of TextBox)(frm, "Text_Stimulus_No").Text = "0"
 
             Dim posi As Double = Current.Mkr(1).Posi
             Click(frm, "BtnMkrPosiH")
@@ -303,6 +317,10 @@ Public Class MainWindowTests
             Click(frm, "Btn_Marker_to_Center")
             Assert.Equal(CDbl(mkr.Text), CDbl(Ctl(Of TextBox)(frm, "Text_Stimulus_Center").Text), 6)
             Assert.Equal(20000.0, Bna(0).Seg(0).dblFreq2, 3)
+
+            ' Over a 10 Hz span, 0.05 Hz a point, a frequency still finds its point.
+            Enter(frm, "Text_Stimulus_Span", "0.00001")
+            Assert.InRange(Bna(0).Fetch(Bna(0).Trc.FreqTbl(150) + 0.01), 150.1, 150.3)
         Finally
             Finish(frm)
         End Try
