@@ -4,17 +4,19 @@
 ''' servers carry " #" and the board number in their title.
 ''' </summary>
 Public Class NACServerCtrl
-    Private Declare Function OpenProcess& Lib "kernel32" (ByVal dwDesiredAccess&, ByVal bInheritHandle&, ByVal dwProcessId&)
-    Private Declare Function TerminateProcess& Lib "kernel32" (ByVal hProcess&, ByVal uExitCode&)
-    Private Declare Function GetWindowThreadProcessId& Lib "USER32" (ByVal hwnd&, lpdwProcessId&)
-    Private Declare Function WaitForSingleObject& Lib "kernel32" (ByVal hHandle&, ByVal dwMilliseconds&)
+    ' Handles, WPARAM, LPARAM and LRESULT take the pointer size of the process (IntPtr); DWORD,
+    ' UINT and BOOL are 32 bits (Integer) in 32-bit and 64-bit processes alike.
+    Private Declare Function OpenProcess Lib "kernel32" (ByVal dwDesiredAccess%, ByVal bInheritHandle%, ByVal dwProcessId%) As IntPtr
+    Private Declare Function TerminateProcess% Lib "kernel32" (ByVal hProcess As IntPtr, ByVal uExitCode%)
+    Private Declare Function GetWindowThreadProcessId% Lib "USER32" (ByVal hwnd As IntPtr, lpdwProcessId%)
+    Private Declare Function WaitForSingleObject% Lib "kernel32" (ByVal hHandle As IntPtr, ByVal dwMilliseconds%)
 
-    Private Declare Function FindWindow& Lib "USER32" Alias "FindWindowA" (<MarshalAs(UnmanagedType.LPStr)> ByVal lpClassName$, ByVal lpWindowName$)
-    Private Declare Function SendMessage& Lib "USER32" Alias "SendMessageA" (ByVal hwnd&, ByVal wMsg&, ByVal wParam&, ByVal lParam&)
+    Private Declare Function FindWindow Lib "USER32" Alias "FindWindowA" (<MarshalAs(UnmanagedType.LPStr)> ByVal lpClassName$, ByVal lpWindowName$) As IntPtr
+    Private Declare Function SendMessage Lib "USER32" Alias "SendMessageA" (ByVal hwnd As IntPtr, ByVal wMsg%, ByVal wParam As IntPtr, ByVal lParam As IntPtr) As IntPtr
     'Windows API
-    Private Declare Function SetForegroundWindow& Lib "USER32" (ByVal hwnd&)
-    Private Declare Sub Sleep Lib "kernel32" (ByVal dwMilliseconds&)
-    Private Declare Function CloseWindow& Lib "USER32" (ByVal hwnd&)
+    Private Declare Function SetForegroundWindow% Lib "USER32" (ByVal hwnd As IntPtr)
+    Private Declare Sub Sleep Lib "kernel32" (ByVal dwMilliseconds%)
+    Private Declare Function CloseWindow% Lib "USER32" (ByVal hwnd As IntPtr)
     'for API
     Private Const WM_DESTROY& = &H2 'WM_DESTROY, Sent when a window is being destroyed.
     Private Const WM_USER& = &H400 'WM_USER

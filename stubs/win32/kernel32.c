@@ -2,8 +2,8 @@
 #include <stdint.h>
 #include <unistd.h>
 
-void Sleep(int64_t dwMilliseconds)
+void Sleep(unsigned int dwMilliseconds)
 {
     if (dwMilliseconds > 0)
-        usleep((useconds_t)(dwMilliseconds * 1000));
+        usleep((useconds_t)dwMilliseconds * 1000);
 }

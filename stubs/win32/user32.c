@@ -26,12 +26,12 @@ static const char *window_dir(void)
     return dir && *dir ? dir : "/tmp/nac-windows";
 }
 
-int64_t FindWindowA(const char *lpClassName, const char *lpWindowName)
+intptr_t FindWindowA(const char *lpClassName, const char *lpWindowName)
 {
     char path[4096], line[1024];
     const char *dir = window_dir();
     struct dirent *e;
-    int64_t found = 0;
+    intptr_t found = 0;
     DIR *d = opendir(dir);
     (void)lpClassName;
     if (!d || !lpWindowName)
@@ -57,7 +57,7 @@ int64_t FindWindowA(const char *lpClassName, const char *lpWindowName)
             continue;
         }
         if (*title == ' ' && strcmp(title + 1, lpWindowName) == 0)
-            found = atoll(e->d_name);
+            found = (intptr_t)atoll(e->d_name);
     }
     closedir(d);
     return found;
@@ -105,13 +105,13 @@ static int64_t deliver(int64_t hwnd, int64_t msg, int64_t wParam, int64_t lParam
     return atoll(buf);
 }
 
-int64_t SendMessageA(int64_t hwnd, int64_t wMsg, int64_t wParam, int64_t lParam)
+intptr_t SendMessageA(intptr_t hwnd, unsigned int wMsg, intptr_t wParam, intptr_t lParam)
 {
     int delivered;
     return deliver(hwnd, wMsg, wParam, lParam, &delivered);
 }
 
-int64_t SetForegroundWindow(int64_t hwnd)
+int SetForegroundWindow(intptr_t hwnd)
 {
     int delivered;
     deliver(hwnd, WM_ACTIVATE, 1, 0, &delivered);
@@ -119,7 +119,7 @@ int64_t SetForegroundWindow(int64_t hwnd)
 }
 
 /* CloseWindow minimizes the window; it does not end its program. */
-int64_t CloseWindow(int64_t hwnd)
+int CloseWindow(intptr_t hwnd)
 {
     int delivered;
     deliver(hwnd, WM_SYSCOMMAND, SC_MINIMIZE, 0, &delivered);

@@ -4,18 +4,18 @@ Imports System.Runtime.InteropServices
 
 <ProgId("WScript.Shell")>
 Friend Class WshShell
-    Private Declare Function FindWindow& Lib "USER32" Alias "FindWindowA" (<MarshalAs(UnmanagedType.LPStr)> ByVal lpClassName$, <MarshalAs(UnmanagedType.LPStr)> ByVal lpWindowName$)
-    Private Declare Function SendMessage& Lib "USER32" Alias "SendMessageA" (ByVal hwnd&, ByVal wMsg&, ByVal wParam&, ByVal lParam&)
-    Private Declare Function SetForegroundWindow& Lib "USER32" (ByVal hwnd&)
-    Private Const WM_KEYDOWN& = &H100
-    Private Const WM_CHAR& = &H102
-    Private Const VK_RETURN& = &HD
-    Private active&
+    Private Declare Function FindWindow Lib "USER32" Alias "FindWindowA" (<MarshalAs(UnmanagedType.LPStr)> ByVal lpClassName$, <MarshalAs(UnmanagedType.LPStr)> ByVal lpWindowName$) As IntPtr
+    Private Declare Function SendMessage Lib "USER32" Alias "SendMessageA" (ByVal hwnd As IntPtr, ByVal wMsg%, ByVal wParam As IntPtr, ByVal lParam As IntPtr) As IntPtr
+    Private Declare Function SetForegroundWindow% Lib "USER32" (ByVal hwnd As IntPtr)
+    Private Const WM_KEYDOWN% = &H100
+    Private Const WM_CHAR% = &H102
+    Private Const VK_RETURN% = &HD
+    Private active As IntPtr
 
     ''' <summary>Brings the window with this title to the front; False when there is none.</summary>
     Public Function AppActivate(ByVal Title As String) As Boolean
-        Dim hwnd& = FindWindow(Nothing, Title)
-        If hwnd = 0 OrElse SetForegroundWindow(hwnd) = 0 Then Return False
+        Dim hwnd As IntPtr = FindWindow(Nothing, Title)
+        If hwnd = IntPtr.Zero OrElse SetForegroundWindow(hwnd) = 0 Then Return False
         active = hwnd
         Return True
     End Function
