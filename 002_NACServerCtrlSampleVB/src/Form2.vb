@@ -25,6 +25,9 @@ Public Class Form2
         Dim lbBoard() As Label = New Label() {Me.labelBoard0, Me.labelBoard1, Me.labelBoard2, Me.labelBoard3, _
             Me.labelBoard4, Me.labelBoard5, Me.labelBoard6, Me.labelBoard7}
         Dim numBo As Integer = mNac.NumberOfBoard()
+        ' A later call starts the lists again, so each box stands once at its board number.
+        alRef.Clear()
+        alPI.Clear()
 
         Dim ii As Integer
 
@@ -62,11 +65,14 @@ Public Class Form2
                 End If
             End If
         Next ii
+        ' A handler attached by an earlier call is taken off first, so each change is sent once.
         For Each box As ComboBox In alRef
+            RemoveHandler box.SelectedIndexChanged, AddressOf NumRef
             AddHandler box.SelectedIndexChanged, AddressOf NumRef
         Next
 
         For Each box As ComboBox In alPI
+            RemoveHandler box.SelectedIndexChanged, AddressOf NumPI
             AddHandler box.SelectedIndexChanged, AddressOf NumPI
         Next
     End Sub

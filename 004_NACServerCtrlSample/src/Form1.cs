@@ -32,6 +32,9 @@ namespace NACServer_Ctrl_Sample
             Label[] lab = { labelBoard0, labelBoard1, labelBoard2, labelBoard3, labelBoard4, labelBoard5, labelBoard6, labelBoard7 };
 
             int iBoardNum = mNac.NumberOfBoard();
+            // A later call starts the lists again, so each box stands once at its board number.
+            alRef.Clear();
+            alPI.Clear();
             for (int i = 0; i < 8; i++)
             {
                 // A combo's position in alRef or alPI is the board number that NumRef and NumPI
@@ -64,12 +67,15 @@ namespace NACServer_Ctrl_Sample
                 }
             }
 
+            // A handler attached by an earlier call is taken off first, so each change is sent once.
             foreach (ComboBox iCombo in alRef)
             {
+                iCombo.SelectedIndexChanged -= (new System.EventHandler(this.NumRef));
                 iCombo.SelectedIndexChanged += (new System.EventHandler(this.NumRef));
             }
             foreach(ComboBox iCombo in alPI)
             {
+                iCombo.SelectedIndexChanged -= (new System.EventHandler(this.NumPI));
                 iCombo.SelectedIndexChanged += (new System.EventHandler(this.NumPI));
             }
 
