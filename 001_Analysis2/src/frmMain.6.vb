@@ -793,14 +793,22 @@ Partial Public Class frmMain
     End Sub
 
     ''' <summary>
-    ''' The control is rendered at its current size and saved as JPEG. Using disposes the bitmap
-    ''' even if Save throws.
+    ''' The control's client area is copied from the screen, as it shows with its children, and
+    ''' saved as JPEG; a part that lies off the screen stays blank. Using disposes the bitmap even
+    ''' if Save throws.
     ''' </summary>
     Public Sub SaveControlImage(ByVal c As Control, ByVal file As String)
-        Dim w As Integer = c.Size.Width
-        Dim h As Integer = c.Size.Height
+        Dim w As Integer = c.ClientSize.Width
+        Dim h As Integer = c.ClientSize.Height
+        ' Painted first, so that a dialog just closed over it is gone from the image.
+        Application.DoEvents()
+        c.Refresh()
+        Dim area As Rectangle = c.RectangleToScreen(c.ClientRectangle)
+        Dim shown As Rectangle = Rectangle.Intersect(area, SystemInformation.VirtualScreen)
         Using bmp As Bitmap = New Bitmap(w, h)
-            c.DrawToBitmap(bmp, New Rectangle(0, 0, w, h))
+            Using g As Graphics = Graphics.FromImage(bmp)
+                If Not shown.IsEmpty Then g.CopyFromScreen(shown.Location, shown.Location - New Size(area.Location), shown.Size)
+            End Using
             bmp.Save(file, System.Drawing.Imaging.ImageFormat.Jpeg)
         End Using
     End Sub

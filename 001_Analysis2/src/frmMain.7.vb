@@ -46,7 +46,8 @@ Partial Public Class frmMain
     End Sub
     Private Sub Btn_Connection_Connect_MouseDown(sender As Object, e As System.Windows.Forms.MouseEventArgs) Handles Btn_Connection_Connect.MouseDown
         If Bna(BdId) Is Nothing Then Exit Sub
-        ' Only a right-click does anything: it copies an image of this window to the clipboard.
+        ' Only a right-click does anything: it copies an image of the active window to the
+        ' clipboard.
         If e.Button <> System.Windows.Forms.MouseButtons.Right Then Exit Sub
         Dim str As String = Btn_Connection_Connect.Text
         Dim color As System.Drawing.Color = Btn_Connection_Connect.ForeColor
@@ -58,12 +59,10 @@ Partial Public Class frmMain
         Threading.Thread.Sleep(300)
         Btn_Connection_Connect.ForeColor = color
         Btn_Connection_Connect.Text = str
-        ' The original text and color are repainted before the window is drawn into the image, so
-        ' it shows the normal button.
+        ' The original text and color are repainted before Alt+PrintScreen is sent, so the
+        ' captured image shows the normal button.
         Application.DoEvents()
-        Dim bmp As New Bitmap(Me.Width, Me.Height)
-        Me.DrawToBitmap(bmp, New Rectangle(0, 0, Me.Width, Me.Height))
-        Clipboard.SetImage(bmp)
+        SendKeys.SendWait("%{PRTSC}")
     End Sub
 
     Private Sub Btn_Calibration_Click(sender As Object, e As System.EventArgs) Handles Btn_Calibration.Click
