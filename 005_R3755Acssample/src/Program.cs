@@ -25,10 +25,10 @@ namespace R3755A_cs_sample
         /// </summary>
         public enum mcrTrace  //mcrTypecontdef
         {
-            BIS_TRAC1_RAW_RE = unchecked(0xD0),   /* トレース1 生データ（Real）*/
-            BIS_TRAC1_RAW_IM = unchecked(0xD1),   /* トレース1 生データ（Imaginary）*/
-            BIS_TRAC1_DAT_RE = unchecked(0x90),   /* トレース1 補正データ（Real）*/
-            BIS_TRAC1_DAT_IM = unchecked(0x91),   /* トレース1 補正データ（Imaginary）*/
+            BIS_TRAC1_RAW_RE = 0xD0,              /* トレース1 生データ（Real）*/
+            BIS_TRAC1_RAW_IM = 0xD1,              /* トレース1 生データ（Imaginary）*/
+            BIS_TRAC1_DAT_RE = 0x90,              /* トレース1 補正データ（Real）*/
+            BIS_TRAC1_DAT_IM = 0x91,              /* トレース1 補正データ（Imaginary）*/
             BIS_TRAC1_UDT_RE = 0x20,              /* トレース1 演算データ（Real）*/
             BIS_TRAC1_UDT_IM = 0x21,              /* トレース1 演算データ（Imaginary）*/
             BIS_TRAC1_LOGMAG = 0x40,              /* トレース1 Log-Mag. */
