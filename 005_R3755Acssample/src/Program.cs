@@ -60,7 +60,7 @@ namespace R3755A_cs_sample
             /// This must stay equal to the sum of the three ACQ bits; if a bit is added, this value
             /// has to change with it.
             /// </summary>
-            BIS_CAL_ACQ_ALL = (0X01 + 0X02 + 0X04),        /* Full Correction acquired */
+            BIS_CAL_ACQ_ALL = (BIS_CAL_ACQ1 + BIS_CAL_ACQ2 + BIS_CAL_ACQ3), /* Full Correction acquired */
             BIS_CAL_DONE = 0X08                    /* done the callibration data storing */
         };
         public enum mcrCalConnector
