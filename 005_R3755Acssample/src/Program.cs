@@ -783,7 +783,7 @@ namespace R3755A_cs_sample
         /*              by Version1.40                        */
         /*  戻り値 = エラーコード                     */
         [DllImport("bis.dll")]
-        public static extern int QrySourPowTab(int lngPID, int lngCh, [Out] float[] dblFreq);
+        public static extern int QrySourPowTab(int lngPID, int lngCh, [Out] float[] fltPow);
 
         /*  BisSourSweTime()        掃引時間モード 設定       */
         /*  IN      lngID                                     */
