@@ -43,17 +43,17 @@ Public Class NACServerCtrl
     ''' with one (for example "C:\..."). Returns the folder it left, so that the caller can change
     ''' back; an empty path changes nothing and is returned as it is.
     ''' </summary>
-    Private Function changeDir(ByRef str_Renamed As String) As String
+    Private Function changeDir(ByRef path As String) As String
         Dim dirName As String
 
-        If Len(str_Renamed) > 0 Then
+        If Len(path) > 0 Then
             dirName = CurDir()
-            Call ChDrive(Mid(str_Renamed, 1, 1))
-            Call ChDir(str_Renamed)
+            Call ChDrive(Mid(path, 1, 1))
+            Call ChDir(path)
 
             changeDir = dirName
         Else
-            changeDir = str_Renamed
+            changeDir = path
         End If
     End Function
     ''' <summary>
