@@ -82,8 +82,6 @@ Public Class NACServerCtrl
     ''' </summary>
     Function StartUp(ByRef path As String) As Integer
         Dim ret As Integer
-        Dim d As String
-        Dim i As Integer
         Dim j As Integer
         Dim serverTitle As String
         Dim FileSys As Object
@@ -92,7 +90,6 @@ Public Class NACServerCtrl
         Dim objHandle As Integer
         Dim compHandle As Integer
 
-        i = 0
         j = 0
         ret = 0
 
@@ -165,7 +162,6 @@ Public Class NACServerCtrl
     ''' </summary>
     Function StartUp2(ByRef path As String, ByRef strOpt As String) As Integer
         Dim ret As Integer
-        Dim d As String
         Dim serverTitle As String
         Dim FileSys As Object
         Dim appFileName As String
@@ -225,7 +221,6 @@ Public Class NACServerCtrl
     ''' </summary>
     Function StartUp3(ByRef path As String, ByRef BdNo As Integer) As Integer
         Dim ret As Integer
-        Dim d As String
         Dim serverTitle As String
         Dim FileSys As Object
         Dim appFileName As String
@@ -281,7 +276,6 @@ Public Class NACServerCtrl
     ''' </summary>
     Function StartUp4(ByRef path As String, ByRef BdNo As Integer, ByRef strOpt As String) As Integer
         Dim ret As Integer
-        Dim d As String
         Dim serverTitle As String
         Dim FileSys As Object
         Dim appFileName As String
@@ -340,8 +334,6 @@ Public Class NACServerCtrl
     ''' </summary>
     Function ToTaskbar() As Integer
         Dim ret As Integer
-        Dim d As String
-        Dim i As Integer
         Dim serverTitle As String
         Dim objHandle As Integer
 
@@ -371,8 +363,6 @@ Public Class NACServerCtrl
     End Function
     Function ToTaskbar2(ByRef BdNo As Integer) As Integer
         Dim ret As Integer
-        Dim d As String
-        Dim i As Integer
         Dim serverTitle As String
         Dim objHandle As Integer
 
