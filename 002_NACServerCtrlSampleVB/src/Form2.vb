@@ -7,7 +7,7 @@ Public Class Form2
     Public alRef As ArrayList = New ArrayList
     Public alPI As ArrayList = New ArrayList
 
-    Private Sub Form1_Load(ByVal sender As Object, ByVal e As EventArgs) Handles MyBase.Load
+    Private Sub Form2_Load(ByVal sender As Object, ByVal e As EventArgs) Handles MyBase.Load
 
         setup(0)
 
