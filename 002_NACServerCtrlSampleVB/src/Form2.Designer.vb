@@ -23,7 +23,7 @@ Partial Class Form2
     <System.Diagnostics.DebuggerStepThrough()> _
     Private Sub InitializeComponent()
         Me.Button_Setup = New System.Windows.Forms.Button()
-        Me.Button2 = New System.Windows.Forms.Button()
+        Me.Button_Shutdown = New System.Windows.Forms.Button()
         Me.Label1 = New System.Windows.Forms.Label()
         Me.Label2 = New System.Windows.Forms.Label()
         Me.Label3 = New System.Windows.Forms.Label()
@@ -63,14 +63,14 @@ Partial Class Form2
         Me.Button_Setup.Text = "Start Up"
         Me.Button_Setup.UseVisualStyleBackColor = True
         '
-        'Button2
+        'Button_Shutdown
         '
-        Me.Button2.Location = New System.Drawing.Point(19, 84)
-        Me.Button2.Name = "Button2"
-        Me.Button2.Size = New System.Drawing.Size(75, 23)
-        Me.Button2.TabIndex = 1
-        Me.Button2.Text = "Shutdown"
-        Me.Button2.UseVisualStyleBackColor = True
+        Me.Button_Shutdown.Location = New System.Drawing.Point(19, 84)
+        Me.Button_Shutdown.Name = "Button_Shutdown"
+        Me.Button_Shutdown.Size = New System.Drawing.Size(75, 23)
+        Me.Button_Shutdown.TabIndex = 1
+        Me.Button_Shutdown.Text = "Shutdown"
+        Me.Button_Shutdown.UseVisualStyleBackColor = True
         '
         'Label1
         '
@@ -341,7 +341,7 @@ Partial Class Form2
         Me.Controls.Add(Me.Label3)
         Me.Controls.Add(Me.Label2)
         Me.Controls.Add(Me.Label1)
-        Me.Controls.Add(Me.Button2)
+        Me.Controls.Add(Me.Button_Shutdown)
         Me.Controls.Add(Me.Button_Setup)
         Me.Name = "Form2"
         Me.Text = "Sample (VB)"
@@ -350,7 +350,7 @@ Partial Class Form2
 
     End Sub
     Friend WithEvents Button_Setup As System.Windows.Forms.Button
-    Friend WithEvents Button2 As System.Windows.Forms.Button
+    Friend WithEvents Button_Shutdown As System.Windows.Forms.Button
     Friend WithEvents Label1 As System.Windows.Forms.Label
     Friend WithEvents Label2 As System.Windows.Forms.Label
     Friend WithEvents Label3 As System.Windows.Forms.Label

@@ -104,7 +104,7 @@ Public Class Form2
 
     End Sub
 
-    Private Sub Button2_Click(ByVal sender As Object, ByVal e As EventArgs) Handles Button2.Click
+    Private Sub Button_Shutdown_Click(ByVal sender As Object, ByVal e As EventArgs) Handles Button_Shutdown.Click
         mNac.ShutDown()
     End Sub
 End Class

@@ -35,7 +35,7 @@ Public Class Form2Tests
             Assert.Equal(0, nac.Get10MHzRef(0))
             Assert.Equal(1, nac.GetPiCircuit(0))
 
-            CType(find("Button2"), Button).PerformClick()
+            CType(find("Button_Shutdown"), Button).PerformClick()
             Assert.Equal(0, nac.GetStatus())
         Finally
             nac.ShutDown()
