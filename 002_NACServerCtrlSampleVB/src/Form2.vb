@@ -81,7 +81,7 @@ Public Class Form2
         Dim state As Integer
 
         ' Box ii was added at position ii, so its position is the board number.
-        idx = alRef.IndexOf(CType(sender, ComboBox))
+        idx = alRef.IndexOf(sender)
         state = CType(sender, ComboBox).SelectedIndex
         mNac.Set10MHzRef(idx, state)
 
@@ -90,7 +90,7 @@ Public Class Form2
         Dim idx As Integer
         Dim state As Integer
 
-        idx = alPI.IndexOf(CType(sender, ComboBox))
+        idx = alPI.IndexOf(sender)
         state = CType(sender, ComboBox).SelectedIndex
         mNac.SetPiCircuit(idx, state)
 
