@@ -1,5 +1,3 @@
-Imports System.Collections.Generic
-Imports System.Windows.Forms
 Imports NACServer_Ctrl
 
 Public Class Form2
