@@ -96,14 +96,14 @@ namespace NACServer_Ctrl_Sample
         private void NumRef(object sender, System.EventArgs e)
         {
             // IndexOf returns the first match, giving board number 0 to 7.
-            int bdnum = alRef.IndexOf(((ComboBox)sender));
+            int bdnum = alRef.IndexOf(sender);
             int iRef = ((ComboBox)sender).SelectedIndex;
             mNac.Set10MHzRef(ref bdnum, ref iRef);
         }
 
         private void NumPI(object sender, System.EventArgs e)
         {
-            int bdnum = alPI.IndexOf(((ComboBox)sender));
+            int bdnum = alPI.IndexOf(sender);
             int iPi = ((ComboBox)sender).SelectedIndex;
             mNac.SetPiCircuit(ref bdnum, ref iPi);
         }
