@@ -669,8 +669,8 @@ Public Class ClsBNA
     ''' channel 3 gives 64 + 2 × 1024 = 2112. It reads the shared Lcl_Ch, so the channel must
     ''' already be chosen.
     ''' </summary>
-    Private Shared Function Lcl_trcNum(ByVal bnaNo As Integer) As Integer
-        Return bnaNo + 1024 * (Lcl_Ch - 1)
+    Private Shared Function Lcl_trcNum(ByVal trcCode As Integer) As Integer
+        Return trcCode + 1024 * (Lcl_Ch - 1)
     End Function
 
     Public Seg(CnstMaxPoint) As SourSeg
@@ -762,10 +762,10 @@ Public Class ClsBNA
     Public Structure StructIdent
         Private ReadOnly strdata() As String
         Private ReadOnly vi As FileVersionInfo
-        Public Sub New(ByVal x As String, ByVal _vi As FileVersionInfo)
+        Public Sub New(ByVal idn As String, ByVal _vi As FileVersionInfo)
             ' Fields 0 to 3 of the split feed BnaCorp, BnaProduct, BnaSirial and BnaVersion. A
             ' reply with fewer fields makes those properties throw.
-            strdata = x.Split(",")
+            strdata = idn.Split(",")
             vi = _vi
             Console.WriteLine("DLL File Version:{0}", vi.FileVersion)
             Console.WriteLine("DLL File MajorPart:{0}", vi.FileMajorPart)
