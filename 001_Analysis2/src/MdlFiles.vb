@@ -48,7 +48,7 @@ Module MdlFiles
     ''' Each value pairs by position with the name at the same index of aryPort. cnvMeasPort maps
     ''' both ways, so the two arrays must stay the same length and order.
     ''' </summary>
-    Dim aryint As Integer() = {0, 1, 16, 256, 512} ' 2 << 0, 2 << 0, 2 << 1, 2 << 7, 2 << 8
+    Dim aryPortCode As Integer() = {0, 1, 16, 256, 512} ' 2 << 0, 2 << 0, 2 << 1, 2 << 7, 2 << 8
 
     Const fmtCal As String = "#0.00000"
 
@@ -788,15 +788,15 @@ Module MdlFiles
     End Function
 
     Private Function cnvMeasPort(ByVal value As String) As Integer  'v4.01Add
-        ' Position n in aryPort pairs with position n in aryint, e.g. S11 with 256. A name not in
+        ' Position n in aryPort pairs with position n in aryPortCode, e.g. S11 with 256. A name not in
         ' aryPort gives index -1 and throws IndexOutOfRangeException.
-        Return aryint(Array.IndexOf(aryPort, value))
+        Return aryPortCode(Array.IndexOf(aryPort, value))
     End Function
 
     Private Function cnvMeasPort(ByVal value As Integer) As String
-        ' A SensFunc value not in aryint gives index -1 and throws, which ends the save in the
+        ' A SensFunc value not in aryPortCode gives index -1 and throws, which ends the save in the
         ' FileStore Catch.
-        Return aryPort(Array.IndexOf(aryint, value))
+        Return aryPort(Array.IndexOf(aryPortCode, value))
     End Function
 
     Private Function cnvMethod(ByVal value As Integer) As String   ''v3.10 ''V1.10
