@@ -179,7 +179,6 @@ Public Class ClsDsp
         If PicRangeX1 < x Then
             x = CInt(PicRangeX1)
         End If
-        Dim wn As Double = PicRangeX1 - PicRangeX0
         Return (scale.pts - 1) / PicRangeWidth * (x - PicRangeX0)
     End Function
 
@@ -366,8 +365,8 @@ Public Class ClsDsp
         ' Adjacent points are 1 apart, so mark_pont equals wpo. For example, wpo 10.25 gives
         ' lvl(10) + 0.25·(lvl(11) − lvl(10)). lvl must hold index Ceiling(wpo).
         If ifp <> iep Then
-            mark_pont = ifp + CDbl((wpo - ifp) / (iep - ifp))
-            mark_level = lvl(ifp) + CDbl((lvl(iep) - lvl(ifp)) * (wpo - ifp) / (iep - ifp))
+            mark_pont = ifp + (wpo - ifp) / (iep - ifp)
+            mark_level = lvl(ifp) + (lvl(iep) - lvl(ifp)) * (wpo - ifp) / (iep - ifp)
         Else
             mark_pont = ifp
             mark_level = lvl(ifp)
