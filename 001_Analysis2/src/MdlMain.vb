@@ -174,28 +174,28 @@ Module MdlMain
         ' The codes match ErrCode. For example, &H100 = 256 = ERR_SOCKET_COM and &H274D = 10061 =
         ' ERR_WSAECONNREFUSED.
         Dim e() As structErr = {
-        New structErr(&H100, "1"), New structErr(&H101, "1"),
-        New structErr(&H102, "1"), New structErr(&H103, "1"),
-        New structErr(&H104, "1"), New structErr(&H105, "1"),
-        New structErr(&H106, "1"), New structErr(&H107, "1"),
-        New structErr(&H108, "1"), New structErr(&H109, "1"),
-        New structErr(&H2714, "1"), 'WSAEINTR
-        New structErr(&H271D, "1"), 'WSAEACCES
-        New structErr(&H271E, "1"), 'WSAEFAULT
-        New structErr(&H2726, "1"), 'WSAEINVAL
-        New structErr(&H2733, "1"), 'WSAEWOULDBLOCK
-        New structErr(&H2734, "1"), 'WSAEINPROGRESS
-        New structErr(&H2735, "1"), ' WSAEALREADY 
-        New structErr(&H2736, "1"), ' WSAENOTSOCK
-        New structErr(&H273F, "1"), '' WSAEAFNOSUPPORT
-        New structErr(&H2740, "1"), '' WSAEADDRINUSE
-        New structErr(&H2741, "1"), '' WSAEADDRNOTAVAIL
-        New structErr(&H2742, "1"), '' WSAENETDOWN
-        New structErr(&H2743, "1"), '' WSAENETUNREACH
-        New structErr(&H2747, "1"), '' WSAENOBUFS
-        New structErr(&H2748, "1"), '' WSAEISCONN
-        New structErr(&H274C, "1"), '' WSAETIMEDOUT
-        New structErr(&H274D, "Unable to connect to server or no targets."), '' WSAECONNREFUSED
+        New structErr(ErrCode.ERR_SOCKET_COM, "1"), New structErr(ErrCode.ERR_SEND_SIZE, "1"),
+        New structErr(ErrCode.ERR_RECV_SIZE, "1"), New structErr(ErrCode.ERR_PACKET_ATTR, "1"),
+        New structErr(ErrCode.ERR_ILLEGAL_COM, "1"), New structErr(ErrCode.ERR_QUERY_BUF, "1"),
+        New structErr(ErrCode.ERR_PARAM_NUM, "1"), New structErr(ErrCode.ERR_NO_TYPE, "1"),
+        New structErr(ErrCode.ERR_TYPE_SIZE, "1"), New structErr(ErrCode.ERR_ALLOC, "1"),
+        New structErr(ErrCode.ERR_WSAEINTR, "1"), 'WSAEINTR
+        New structErr(ErrCode.ERR_WSAEACCES, "1"), 'WSAEACCES
+        New structErr(ErrCode.ERR_WSAEFAULT, "1"), 'WSAEFAULT
+        New structErr(ErrCode.ERR_WSAEINVAL, "1"), 'WSAEINVAL
+        New structErr(ErrCode.ERR_WSAEWOULDBLOCK, "1"), 'WSAEWOULDBLOCK
+        New structErr(ErrCode.ERR_WSAEINPROGRESS, "1"), 'WSAEINPROGRESS
+        New structErr(ErrCode.ERR_WSAEALREADY, "1"), ' WSAEALREADY 
+        New structErr(ErrCode.ERR_WSAENOTSOCK, "1"), ' WSAENOTSOCK
+        New structErr(ErrCode.ERR_WSAEAFNOSUPPORT, "1"), '' WSAEAFNOSUPPORT
+        New structErr(ErrCode.ERR_WSAEADDRINUSE, "1"), '' WSAEADDRINUSE
+        New structErr(ErrCode.ERR_WSAEADDRNOTAVAIL, "1"), '' WSAEADDRNOTAVAIL
+        New structErr(ErrCode.ERR_WSAENETDOWN, "1"), '' WSAENETDOWN
+        New structErr(ErrCode.ERR_WSAENETUNREACH, "1"), '' WSAENETUNREACH
+        New structErr(ErrCode.ERR_WSAENOBUFS, "1"), '' WSAENOBUFS
+        New structErr(ErrCode.ERR_WSAEISCONN, "1"), '' WSAEISCONN
+        New structErr(ErrCode.ERR_WSAETIMEDOUT, "1"), '' WSAETIMEDOUT
+        New structErr(ErrCode.ERR_WSAECONNREFUSED, "Unable to connect to server or no targets."), '' WSAECONNREFUSED
         New structErr(&H2761, "1"), '' WSANOTINITIALISED
         New structErr(&H2763, "1")  ''  WSAEPARAMETER
         }
