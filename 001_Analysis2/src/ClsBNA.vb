@@ -864,7 +864,7 @@ Public Class ClsBNA
             Return Lcl_Ch
         End Get
         Set(ByVal Value As Integer)
-            If (1 <= Value And Value <= 4) Then
+            If (1 <= Value And Value <= CnstNumOfCh) Then
                 Lcl_Ch = Value
                 BisMeasAct(Lcl_lngPID, Lcl_Ch)
                 QryBnaSettings()
@@ -897,10 +897,10 @@ Public Class ClsBNA
         End Get
         Set(ByVal value As Integer)
             ' Clamped to 0..5, the range of mcrZConvMode.
-            If value < 0 Then
-                value = 0
-            ElseIf 5 < value Then
-                value = 5
+            If value < mcrZConvMode.BIS_CONV_OFF Then
+                value = mcrZConvMode.BIS_CONV_OFF
+            ElseIf mcrZConvMode.BIS_CONV_1DS < value Then
+                value = mcrZConvMode.BIS_CONV_1DS
             End If
             BisCalcTranImpType(Lcl_lngPID, value)
         End Set
@@ -918,7 +918,7 @@ Public Class ClsBNA
         Set(ByVal value As Integer)
             ' Only the five mcrSensFuncMeasPort values are sent, and only when they differ from
             ' the cached one.
-            If (Lcl_MeasPort <> value AndAlso ((value = 1) Or (value = 0) Or (value = 16) Or (value = 256) Or (value = 512))) Then
+            If (Lcl_MeasPort <> value AndAlso ((value = mcrSensFuncMeasPort.BIS_MEAS_A) Or (value = mcrSensFuncMeasPort.BIS_MEAS_R) Or (value = mcrSensFuncMeasPort.BIS_MEAS_AR) Or (value = mcrSensFuncMeasPort.BIS_MEAS_S11) Or (value = mcrSensFuncMeasPort.BIS_MEAS_S21))) Then
                 Lcl_MeasPort = value
                 BisSensFunc(Lcl_lngPID, Lcl_MeasPort)
             End If
@@ -1011,7 +1011,7 @@ Public Class ClsBNA
         ''' <summary>
         ''' Acquire_Status is indexed by channel number 1..4; index 0 is not used.
         ''' </summary>
-        Private ReadOnly Acquire_Status(4) As Integer
+        Private ReadOnly Acquire_Status(CnstNumOfCh) As Integer
         Public CkitUser1 As StructCkitUserParam1
         Public CkitUser2 As CkitUser
         Public ForCalSegPoints As Integer
@@ -1172,21 +1172,21 @@ Public Class ClsBNA
             ' return value is the result of the wait.
             BisSensCorrColl(bna.Lcl_lngPID, 0)
             Dim ret As Integer = BisInitWai(bna.Lcl_lngPID)
-            Acquire_Status(bna.Ch) = Acquire_Status(bna.Ch) Or 1
+            Acquire_Status(bna.Ch) = Acquire_Status(bna.Ch) Or mcrCalAcquire.BIS_CAL_ACQ1
             Return ret
         End Function
 
         Public Function ExeShort() As Integer
             BisSensCorrColl(bna.Lcl_lngPID, 1)
             Dim ret As Integer = BisInitWai(bna.Lcl_lngPID)
-            Acquire_Status(bna.Ch) = Acquire_Status(bna.Ch) Or 2
+            Acquire_Status(bna.Ch) = Acquire_Status(bna.Ch) Or mcrCalAcquire.BIS_CAL_ACQ2
             Return ret
         End Function
 
         Public Function ExeLoad() As Integer
             BisSensCorrColl(bna.Lcl_lngPID, 2)
             Dim ret As Integer = BisInitWai(bna.Lcl_lngPID)
-            Acquire_Status(bna.Ch) = Acquire_Status(bna.Ch) Or 4
+            Acquire_Status(bna.Ch) = Acquire_Status(bna.Ch) Or mcrCalAcquire.BIS_CAL_ACQ3
             Return ret
         End Function
 
@@ -1197,7 +1197,7 @@ Public Class ClsBNA
         ''' </summary>
         Public Function ExeDone() As Integer
             Dim ret As Integer
-            If Acquire_Status(bna.Ch) = 7 Then
+            If Acquire_Status(bna.Ch) = mcrCalAcquire.BIS_CAL_ACQ_ALL Then
                 ret = BisSensCorrCollSave(bna.Lcl_lngPID)
                 Acquire_Status(bna.Ch) = 15
                 ret = CInt(getCalSegTbl())
@@ -1211,7 +1211,7 @@ Public Class ClsBNA
         ''' </summary>
         Public Function ExeNormalize() As Integer
             ExeOpen()
-            Acquire_Status(bna.Ch) = Acquire_Status(bna.Ch) Or 1
+            Acquire_Status(bna.Ch) = Acquire_Status(bna.Ch) Or mcrCalAcquire.BIS_CAL_ACQ1
             Dim ret As Integer = CInt(getCalSegTbl())
             bna.Cal.GetCalData(ForCalBuf1, CInt(CalPoints))
             Return ret
@@ -2736,12 +2736,12 @@ Public Class ClsBNA
                     ' user traces, 3 uses make_YRefl on the data traces, 1 uses make_YTrans, and 0
                     ' and 5 leave CnvG and CnvB unchanged.
                     Select Case bna.ZConversion
-                        Case 2, 4
+                        Case mcrZConvMode.BIS_CONV_YTRANS, mcrZConvMode.BIS_CONV_YREFL
                             Array.Copy(bna.Trc.UdtReal.Data, bna.Trc.CnvG.Data, last + 1)
                             Array.Copy(bna.Trc.UdtImag.Data, bna.Trc.CnvB.Data, last + 1)
-                        Case 3
+                        Case mcrZConvMode.BIS_CONV_ZREFL
                             make_YRefl(0, last + 1, bna.Z0, bna.Trc.DatReal.Data, bna.Trc.DatImag.Data, bna.Trc.CnvG.Data, bna.Trc.CnvB.Data)
-                        Case 1
+                        Case mcrZConvMode.BIS_CONV_ZTRANS
                             make_YTrans(0, last + 1, bna.Z0, bna.Trc.DatReal.Data, bna.Trc.DatImag.Data, bna.Trc.CnvG.Data, bna.Trc.CnvB.Data)
                     End Select
                 End If
