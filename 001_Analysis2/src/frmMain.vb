@@ -1,7 +1,5 @@
 Imports System.ComponentModel
 Imports System.Threading
-Imports vxlapi_NET.XLDefine
-Imports vxlapi_NET.XLDriver
 
 <Global.Microsoft.VisualBasic.CompilerServices.DesignerGenerated()>
 Partial Public Class frmMain
