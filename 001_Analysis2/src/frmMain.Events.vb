@@ -176,7 +176,7 @@ Partial Public Class frmMain
         ' Each button stores its own SensFunc code and refreshes. The code runs only when the
         ' button ends up checked.
         If RdoBtn_Meas_R.Checked Then
-            Bna(BdId).SensFunc = 0
+            Bna(BdId).SensFunc = ClsBNA.mcrSensFuncMeasPort.BIS_MEAS_R
             Get_stim()
         End If
     End Sub
@@ -187,7 +187,7 @@ Partial Public Class frmMain
         End If
 
         If RdoBtn_Meas_A.Checked Then
-            Bna(BdId).SensFunc = 1
+            Bna(BdId).SensFunc = ClsBNA.mcrSensFuncMeasPort.BIS_MEAS_A
             Get_stim()
         End If
     End Sub
@@ -198,7 +198,7 @@ Partial Public Class frmMain
         End If
 
         If RdoBtn_Meas_AR.Checked Then
-            Bna(BdId).SensFunc = 16
+            Bna(BdId).SensFunc = ClsBNA.mcrSensFuncMeasPort.BIS_MEAS_AR
             Get_stim()
         End If
     End Sub
@@ -209,7 +209,7 @@ Partial Public Class frmMain
         End If
 
         If RdoBtn_Meas_S11.Checked Then
-            Bna(BdId).SensFunc = 256
+            Bna(BdId).SensFunc = ClsBNA.mcrSensFuncMeasPort.BIS_MEAS_S11
             Get_stim()
         End If
     End Sub
@@ -220,7 +220,7 @@ Partial Public Class frmMain
         End If
 
         If RdoBtn_Meas_S21.Checked Then
-            Bna(BdId).SensFunc = 512
+            Bna(BdId).SensFunc = ClsBNA.mcrSensFuncMeasPort.BIS_MEAS_S21
             Get_stim()
         End If
     End Sub
