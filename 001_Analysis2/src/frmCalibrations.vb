@@ -184,7 +184,7 @@ Public Class frmCalibrations
         If CmbBox_Cal.SelectedIndex = 0 Then Exit Sub
         ' Acqure bits, as get_stim decodes them: 1 open, 2 short, 4 load, 8 done. Done runs only
         ' when the value is exactly 7, i.e. open, short and load acquired and no other bit set.
-        If Bna(BdId).Cal.Acqure <> 7 Then Exit Sub
+        If Bna(BdId).Cal.Acqure <> ClsBNA.mcrCalAcquire.BIS_CAL_ACQ_ALL Then Exit Sub
         Bna(BdId).Cal.ExeDone()
         If Chk_CalCollectively.Checked Then
             Dim After_Ch As Integer
@@ -349,10 +349,10 @@ Public Class frmCalibrations
         End If
         ' Each Acquire bit colours its step button, e.g. Acquire = 5 shows Open and Load in
         ' HotPink.
-        Btn_Cal_Open.BackColor = If((Acquire And 1) = 1, Color.HotPink, SystemColors.ControlLight)
-        Btn_Cal_Short.BackColor = If((Acquire And 2) = 2, Color.HotPink, SystemColors.ControlLight)
-        Btn_Cal_Load.BackColor = If((Acquire And 4) = 4, Color.HotPink, SystemColors.ControlLight)
-        Btn_Cal_Done.BackColor = If((Acquire And 8) = 8, Color.HotPink, SystemColors.ControlLight)
+        Btn_Cal_Open.BackColor = If((Acquire And ClsBNA.mcrCalAcquire.BIS_CAL_ACQ1) = ClsBNA.mcrCalAcquire.BIS_CAL_ACQ1, Color.HotPink, SystemColors.ControlLight)
+        Btn_Cal_Short.BackColor = If((Acquire And ClsBNA.mcrCalAcquire.BIS_CAL_ACQ2) = ClsBNA.mcrCalAcquire.BIS_CAL_ACQ2, Color.HotPink, SystemColors.ControlLight)
+        Btn_Cal_Load.BackColor = If((Acquire And ClsBNA.mcrCalAcquire.BIS_CAL_ACQ3) = ClsBNA.mcrCalAcquire.BIS_CAL_ACQ3, Color.HotPink, SystemColors.ControlLight)
+        Btn_Cal_Done.BackColor = If((Acquire And ClsBNA.mcrCalAcquire.BIS_CAL_DONE) = ClsBNA.mcrCalAcquire.BIS_CAL_DONE, Color.HotPink, SystemColors.ControlLight)
 
         ' Kit fields are refreshed only while CAL Kits is ticked. Otherwise those group boxes are
         ' outside the compact window.

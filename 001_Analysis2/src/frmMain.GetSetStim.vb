@@ -79,10 +79,10 @@ Partial Public Class frmMain
                 dspFormInitCal(CmbBox_Cal.SelectedIndex <> 0)
                 Btn_Cal_Open.Visible = True
                 Btn_Cal_Open.Text = If(CmbBox_Cal.SelectedIndex = 0, "Norm", "Open")
-                Btn_Cal_Open.BackColor = If((acq And 1) = 1, Color.HotPink, SystemColors.ControlLight)
-                Btn_Cal_Short.BackColor = If((acq And 2) = 2, Color.HotPink, SystemColors.ControlLight)
-                Btn_Cal_Load.BackColor = If((acq And 4) = 4, Color.HotPink, SystemColors.ControlLight)
-                Btn_Cal_Done.BackColor = If((acq And 8) = 8, Color.HotPink, SystemColors.ControlLight)
+                Btn_Cal_Open.BackColor = If((acq And ClsBNA.mcrCalAcquire.BIS_CAL_ACQ1) = ClsBNA.mcrCalAcquire.BIS_CAL_ACQ1, Color.HotPink, SystemColors.ControlLight)
+                Btn_Cal_Short.BackColor = If((acq And ClsBNA.mcrCalAcquire.BIS_CAL_ACQ2) = ClsBNA.mcrCalAcquire.BIS_CAL_ACQ2, Color.HotPink, SystemColors.ControlLight)
+                Btn_Cal_Load.BackColor = If((acq And ClsBNA.mcrCalAcquire.BIS_CAL_ACQ3) = ClsBNA.mcrCalAcquire.BIS_CAL_ACQ3, Color.HotPink, SystemColors.ControlLight)
+                Btn_Cal_Done.BackColor = If((acq And ClsBNA.mcrCalAcquire.BIS_CAL_DONE) = ClsBNA.mcrCalAcquire.BIS_CAL_DONE, Color.HotPink, SystemColors.ControlLight)
 
                 Disp_ScaleParam()
 

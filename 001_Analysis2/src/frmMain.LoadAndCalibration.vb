@@ -244,7 +244,7 @@ Partial Public Class frmMain
         If CmbBox_Cal.SelectedIndex = 0 Then Exit Sub
         ' Acqure is only checked on the current channel. The other checked channels run ExeDone
         ' without checking their own Acqure.
-        If Bna(BdId).Cal.Acqure <> 7 Then Exit Sub
+        If Bna(BdId).Cal.Acqure <> ClsBNA.mcrCalAcquire.BIS_CAL_ACQ_ALL Then Exit Sub
 
         Bna(BdId).Cal.ExeDone()
         If Chk_CalCollectively.Checked Then
