@@ -201,14 +201,14 @@ Partial Public Class frmMain
 					'-------------------------------------------
 					'  Equivalent component
 					'-------------------------------------------
-					If Chk_Equivalent.Checked And Bna(BdId).ZConversion <> 0 Then
+					If Chk_Equivalent.Checked And Bna(BdId).ZConversion <> ClsBNA.mcrZConvMode.BIS_CONV_OFF Then
 						' This block uses its own column at x=430 and restarts the line count, so
 						' it does not push down the lines on the left.
 						intStartX = 430 : intStartY = 30 : intLineCnt = 0
 						' Values are computed only for Cal.Method 2 with ZConversion 3 or 4, or
 						' Cal.Method 1 with ZConversion 1 or 2. Any other pair shows "Invalid
 						' mode."
-						If (Bna(BdId).Cal.Method = 2 And (Bna(BdId).ZConversion = 4 Or Bna(BdId).ZConversion = 3)) Or (Bna(BdId).Cal.Method = 1 And (Bna(BdId).ZConversion = 2 Or Bna(BdId).ZConversion = 1)) Then
+						If (Bna(BdId).Cal.Method = ClsBNA.mcrCalMethod.BIS_CAL_1PORT And (Bna(BdId).ZConversion = ClsBNA.mcrZConvMode.BIS_CONV_YREFL Or Bna(BdId).ZConversion = ClsBNA.mcrZConvMode.BIS_CONV_ZREFL)) Or (Bna(BdId).Cal.Method = ClsBNA.mcrCalMethod.BIS_CAL_TRANS And (Bna(BdId).ZConversion = ClsBNA.mcrZConvMode.BIS_CONV_YTRANS Or Bna(BdId).ZConversion = ClsBNA.mcrZConvMode.BIS_CONV_ZTRANS)) Then
 							Dim sngTempFm As Double = Current.EquivalentFMHz
 							' EquData is read only when EquCkt4 returns True; otherwise a single
 							' red line is drawn.
