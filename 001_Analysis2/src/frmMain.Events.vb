@@ -371,7 +371,7 @@ Partial Public Class frmMain
         End If
         ' The indexes 0 to 6 must follow the combo list order Logmag, Linmag, Phase, GrpDelay,
         ' SWR, Real, Imag. The TrcBtn array in SetUnderLineButton uses the same order.
-        CmbBox_Trc1.SelectedIndex = 0
+        CmbBox_Trc1.SelectedIndex = ENumTrace.Logmag
         Label_MkrTergetTrace.Text = CmbBox_Trc1.Text
         Label_MkrTergetTraceScale.Text = Label_MkrTergetTrace.Text
         SetUnderLineButton(Btn_Trc_Logmag)
@@ -391,7 +391,7 @@ Partial Public Class frmMain
             Chk_Trc_Linmag.Checked = True
             grid_reset = True
         End If
-        CmbBox_Trc1.SelectedIndex = 1
+        CmbBox_Trc1.SelectedIndex = ENumTrace.Linmag
         Label_MkrTergetTrace.Text = CmbBox_Trc1.Text
         Label_MkrTergetTraceScale.Text = Label_MkrTergetTrace.Text
         SetUnderLineButton(Btn_Trc_Linmag)
@@ -411,7 +411,7 @@ Partial Public Class frmMain
             Chk_Trc_Phase.Checked = True
             grid_reset = True
         End If
-        CmbBox_Trc1.SelectedIndex = 2
+        CmbBox_Trc1.SelectedIndex = ENumTrace.Phase
         Label_MkrTergetTrace.Text = CmbBox_Trc1.Text
         Label_MkrTergetTraceScale.Text = Label_MkrTergetTrace.Text
         SetUnderLineButton(Btn_Trc_Phase)
@@ -431,7 +431,7 @@ Partial Public Class frmMain
             Chk_Trc_Delay.Checked = True
             grid_reset = True
         End If
-        CmbBox_Trc1.SelectedIndex = 3
+        CmbBox_Trc1.SelectedIndex = ENumTrace.GrpDelay
         Label_MkrTergetTrace.Text = CmbBox_Trc1.Text
         Label_MkrTergetTraceScale.Text = Label_MkrTergetTrace.Text
         SetUnderLineButton(Btn_Trc_GrpDelay)
@@ -451,7 +451,7 @@ Partial Public Class frmMain
             Chk_Trc_SWR.Checked = True
             grid_reset = True
         End If
-        CmbBox_Trc1.SelectedIndex = 4
+        CmbBox_Trc1.SelectedIndex = ENumTrace.Swr
         Label_MkrTergetTrace.Text = CmbBox_Trc1.Text
         Label_MkrTergetTraceScale.Text = Label_MkrTergetTrace.Text
         SetUnderLineButton(Btn_Trc_SWR)
@@ -471,7 +471,7 @@ Partial Public Class frmMain
             Chk_Trc_Real.Checked = True
             grid_reset = True
         End If
-        CmbBox_Trc1.SelectedIndex = 5
+        CmbBox_Trc1.SelectedIndex = ENumTrace.Real
         Label_MkrTergetTrace.Text = CmbBox_Trc1.Text
         Label_MkrTergetTraceScale.Text = Label_MkrTergetTrace.Text
         SetUnderLineButton(Btn_Trc_Real)
@@ -491,7 +491,7 @@ Partial Public Class frmMain
             Chk_Trc_Imag.Checked = True
             grid_reset = True
         End If
-        CmbBox_Trc1.SelectedIndex = 6
+        CmbBox_Trc1.SelectedIndex = ENumTrace.Imag
         Label_MkrTergetTrace.Text = CmbBox_Trc1.Text
         Label_MkrTergetTraceScale.Text = Label_MkrTergetTrace.Text
         SetUnderLineButton(Btn_Trc_Imag)

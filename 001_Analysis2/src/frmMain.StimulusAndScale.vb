@@ -86,11 +86,11 @@ Partial Public Class frmMain
         ' 1e6 and 1e3; any other index leaves the value as typed. Example: 2.4 at index 0 gives
         ' 2.4e9 Hz.
         Select Case CmbBox_Stimulus_Unit.SelectedIndex
-            Case 0
+            Case ENumFreqUnitIndex.GHz
                 cfreq = cfreq * 1000000000.0#
-            Case 1
+            Case ENumFreqUnitIndex.MHz
                 cfreq = cfreq * 1000000.0#
-            Case 2
+            Case ENumFreqUnitIndex.KHz
                 cfreq = cfreq * 1000.0#
         End Select
 
