@@ -28,7 +28,7 @@ Partial Public Class frmMain
             trigger_0 = Convert.ToInt32(Text_Trigger_0.Text)
             ' Only Enter (13) applies the upper clamp. Other keys only rewrite the text as a plain
             ' integer, so "0050" becomes "50".
-            If keycode = 13 Then
+            If keycode = Keys.Enter Then
                 If Bna(BdId).SegPoints <= trigger_0 Then
                     trigger_0 = Bna(BdId).SegPoints - 1
                 End If
@@ -68,7 +68,7 @@ Partial Public Class frmMain
             ' Same rules as Trigger 0: parsing uses the text before the key, and the clamp applies
             ' only on Enter.
             trigger1 = Convert.ToInt32(Text_Trigger_1.Text)
-            If keycode = 13 Then
+            If keycode = Keys.Enter Then
                 If Bna(BdId).SegPoints <= trigger1 Then
                     trigger1 = Bna(BdId).SegPoints - 1
                 End If
@@ -114,7 +114,7 @@ Partial Public Class frmMain
         Dim st_time As Single
 
         Try
-            If keycode = 13 Then
+            If keycode = Keys.Enter Then
                 ' stim_no is parsed but not used. If Text_Stimulus_No does not hold an integer,
                 ' the exception skips the sweep-time update.
                 stim_no = Convert.ToInt32(Text_Stimulus_No.Text)
@@ -151,7 +151,7 @@ Partial Public Class frmMain
         Dim st_time As Int32
 
         Try
-            If keycode = 13 Then
+            If keycode = Keys.Enter Then
                 stim_no = Convert.ToInt32(Text_Stimulus_No.Text)
                 ' The KeyPress filter allows ".", but ToInt32 rejects fractional text such as
                 ' "1.5". The Catch then drops it, and Aperture keeps its old value.
@@ -863,7 +863,7 @@ Partial Public Class frmMain
             End If
             ' Parsing runs on every key. Invalid text is dropped by the empty Catch.
             equi_fMHz = Convert.ToDouble(Text_Equivalent.Text)
-            If keycode = 13 Then
+            If keycode = Keys.Enter Then
                 ' The box value is multiplied by 1,000,000 before it is stored, so 10.7 becomes
                 ' 10700000. It is applied only on Enter.
                 Current.EquivalentFMHz = equi_fMHz * 1000000

@@ -43,7 +43,7 @@ Public Class frmRipple
             ' error is ignored and the stored threshold is kept.
             Try
                 If Text_Ripple_ThresHold.Text <> "" Then
-                    If Key = 13 Then 'ENTER
+                    If Key = Keys.Enter Then 'ENTER
                         Dim Ripple_ThresHold As Single = Convert.ToSingle(Text_Ripple_ThresHold.Text)
                         Current.Ripple.ThresHold = Ripple_ThresHold
                         get_stim()
