@@ -324,8 +324,7 @@ Public Class frmCalibrations
         Dim i As Integer = Bna(BdId).Cal.Status(CalStatus)
         Dim Acquire As Integer = Bna(BdId).Cal.Acqure
 
-        ' IIf returns Object, hence the CType.
-        Chk_Cal.Checked = CType(IIf(0 < i, True, False), Boolean)
+        Chk_Cal.Checked = 0 < i
 
         For Each c As CheckBox In {Chk_CalCH1, Chk_CalCH2, Chk_CalCH3, Chk_CalCH4}
             c.Enabled = Chk_CalCollectively.Checked

@@ -16,7 +16,7 @@ Partial Public Class frmMain
         Dim dblFreq As Double = 0
         Dim fltVal As Single = 0
         Dim Mkrdata As Int32
-        Mkrdata = CInt(CmbBox_Trc1.SelectedIndex)
+        Mkrdata = CmbBox_Trc1.SelectedIndex
         Bna(BdId).Fetch.Max(0, Bna(BdId).SegPoints - 1, Trc(Mkrdata), dblPosi, dblFreq, fltVal)
 
         Current.Mkr(Current.MkrActiveNum).Posi = dblPosi 'マーカ移動
@@ -35,7 +35,7 @@ Partial Public Class frmMain
         Dim dblFreq As Double = 0
         Dim fltVal As Single = 0
         Dim Mkrdata As Int32
-        Mkrdata = CInt(CmbBox_Trc1.SelectedIndex)
+        Mkrdata = CmbBox_Trc1.SelectedIndex
         Bna(BdId).Fetch.Min(0, Bna(BdId).SegPoints - 1, Trc(Mkrdata), dblPosi, dblFreq, fltVal)
 
         Current.Mkr(Current.MkrActiveNum).Posi = dblPosi 'マーカ移動

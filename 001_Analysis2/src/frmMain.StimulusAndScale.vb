@@ -580,7 +580,7 @@ Partial Public Class frmMain
 
         For i As Integer = LBound(smlScale) To UBound(smlScale)
             If Math.Floor(tmp / smlScale(i)) < 2.0 Then
-                tmp = CDbl(smlScale(i + 1) * ResScale)
+                tmp = smlScale(i + 1) * ResScale
                 Exit For
             End If
         Next i
