@@ -43,7 +43,6 @@ Public Class frmDld
         Dim mySW As New System.Diagnostics.Stopwatch
 
         Const org_ch As Integer = 1
-        Const set_ch1 As Integer = dldCh
 
 
         ' The measurement runs with Sweep.OnOff at 0, on channel 2, and channel 1 is restored at
@@ -53,7 +52,7 @@ Public Class frmDld
         mySW.Reset()
         mySW.Start()
 
-        Bna(BdId).Ch = set_ch1
+        Bna(BdId).Ch = dldCh
 
         Bna(BdId).Sweep.Start(True)
         ' The measurement point count comes from Current_DLD.point, which is set only by Setting.
@@ -78,7 +77,6 @@ Public Class frmDld
 
 
         Const org_ch As Integer = 1
-        Const set_ch1 As Integer = dldCh
         ' Read before anything is changed, so an empty or non-numeric box ends here with the
         ' buttons and channels untouched. This is the only place the SegNo box is read.
         Dim segNo As Integer
@@ -89,7 +87,7 @@ Public Class frmDld
 
         ' Copies channel 1 conditions to channel 2 before the segment is built from them. The
         ' order matters.
-        Bna(BdId).Dld.CopySettingSonditionsToCh(org_ch, set_ch1, segNo)     'DLD測定条件をCh設定する関数
+        Bna(BdId).Dld.CopySettingSonditionsToCh(org_ch, dldCh, segNo)     'DLD測定条件をCh設定する関数
         ' Current_DLD.point drives the trace, grid, CSV and auto-scale ranges until the next
         ' Setting.
         Current_DLD.point = Bna(BdId).Dld.Create_DldSegment()   'ＤＬＤのセグメントを作成する関数
