@@ -48,12 +48,9 @@ Partial Public Class frmMain
             Else
                 divValue -= 0.1F
             End If
-            ' A visible unit box scales the shown values to base values.
-            If CmbBox_Scale1_Ref_Unit.Visible Then chg_scale_unit(refValue, CmbBox_Scale1_Ref_Unit.SelectedIndex)
-            If CmbBox_Scale1_Div_Unit.Visible Then chg_scale_unit(divValue, CmbBox_Scale1_Div_Unit.SelectedIndex)
             ' If any of the three boxes fails to parse, the exception is swallowed and nothing is
             ' sent to the analyzer.
-            Set_ScaleParam_to_BNA(CmbBox_Trc1, refValue, divValue, posiValue)
+            Lcl_SetShownScaleParam(refValue, divValue, posiValue)
         Catch ex As Exception
         End Try
         ' This runs even when parsing or sending failed, so the displayed settings are always
@@ -88,9 +85,7 @@ Partial Public Class frmMain
                         Case Keys.Down
                             posiValue -= 1
                     End Select
-                    If CmbBox_Scale1_Ref_Unit.Visible Then chg_scale_unit(refValue, CmbBox_Scale1_Ref_Unit.SelectedIndex)
-                    If CmbBox_Scale1_Div_Unit.Visible Then chg_scale_unit(divValue, CmbBox_Scale1_Div_Unit.SelectedIndex)
-                    Set_ScaleParam_to_BNA(CmbBox_Trc1, refValue, divValue, posiValue)
+                    Lcl_SetShownScaleParam(refValue, divValue, posiValue)
                 Catch ex As Exception
                 End Try
                 Get_stim()
@@ -110,9 +105,7 @@ Partial Public Class frmMain
             Else
                 posiValue -= 1
             End If
-            If CmbBox_Scale1_Ref_Unit.Visible Then chg_scale_unit(refValue, CmbBox_Scale1_Ref_Unit.SelectedIndex)
-            If CmbBox_Scale1_Div_Unit.Visible Then chg_scale_unit(divValue, CmbBox_Scale1_Div_Unit.SelectedIndex)
-            Set_ScaleParam_to_BNA(CmbBox_Trc1, refValue, divValue, posiValue)
+            Lcl_SetShownScaleParam(refValue, divValue, posiValue)
         Catch ex As Exception
         End Try
         Get_stim()

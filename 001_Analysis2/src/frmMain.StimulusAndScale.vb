@@ -622,6 +622,15 @@ Partial Public Class frmMain
         trc(cb.SelectedIndex).SetScale(ref, pdiv, pos)
         Return cb.SelectedIndex
     End Function
+    ''' <summary>
+    ''' Writes scale values as the boxes show them: a visible unit box scales ref and div to base
+    ''' values first.
+    ''' </summary>
+    Private Sub Lcl_SetShownScaleParam(ByVal ref As Single, ByVal pdiv As Single, ByVal pos As Integer)
+        If CmbBox_Scale1_Ref_Unit.Visible Then chg_scale_unit(ref, CmbBox_Scale1_Ref_Unit.SelectedIndex)
+        If CmbBox_Scale1_Div_Unit.Visible Then chg_scale_unit(pdiv, CmbBox_Scale1_Div_Unit.SelectedIndex)
+        Set_ScaleParam_to_BNA(CmbBox_Trc1, ref, pdiv, pos)
+    End Sub
     Private Function Get_ScaleParam_from_BNA(cb As ComboBox, ByRef ref As Single, ByRef pdiv As Single, ByRef pos As Integer)
         If Bna(BdId) Is Nothing Then Return -1
         Dim trc() As ClsBNA.clsTrace.StructTrace = {Bna(BdId).Trc.Logmag, Bna(BdId).Trc.Linmag, Bna(BdId).Trc.Phase, Bna(BdId).Trc.GrpDelay, Bna(BdId).Trc.Swr, Bna(BdId).Trc.UdtReal, Bna(BdId).Trc.UdtImag}
@@ -678,18 +687,15 @@ Partial Public Class frmMain
             Dim lclDiv As Single = Convert.ToSingle(Text_Scale1_Div.Text)
             Dim lclPos As Integer = Convert.ToInt32(Text_Scale1_Posi.Text)
 
-            ' Scrolling toward the user (negative delta) raises ref by 0.1 in the unit shown. A
-            ' visible unit box scales the shown values to base values, as the key handlers do.
+            ' Scrolling toward the user (negative delta) raises ref by 0.1 in the unit shown.
             If e.Delta < 0 Then 'UP_KEY
                 lclRef = lclRef + 0.1F
             Else 'DOWN_KEY
                 lclRef = lclRef - 0.1F
             End If
-            If CmbBox_Scale1_Ref_Unit.Visible Then chg_scale_unit(lclRef, CmbBox_Scale1_Ref_Unit.SelectedIndex)
-            If CmbBox_Scale1_Div_Unit.Visible Then chg_scale_unit(lclDiv, CmbBox_Scale1_Div_Unit.SelectedIndex)
 
             ' With no instrument, Set_ScaleParam_to_BNA returns -1 and nothing is written.
-            Set_ScaleParam_to_BNA(CmbBox_Trc1, lclRef, lclDiv, lclPos)
+            Lcl_SetShownScaleParam(lclRef, lclDiv, lclPos)
         Catch ex As Exception
         End Try
         Call Get_stim()
